@@ -1,0 +1,8 @@
+''' <summary>
+''' メッセージダイアログ
+''' </summary>
+Partial Public Class frmMessage
+    Inherits System.Windows.Forms.Form
+
+
+End Class
