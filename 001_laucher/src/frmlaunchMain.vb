@@ -65,9 +65,8 @@ Public Class frmlaunchMain
     Private Sub lblURLInfomation_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblURLInfomation.Click
         Dim strlblURLInfomation As String = lblURLInfomation.Text
 
-        ' On .NET Framework, Process.Start with a string uses shell execute, so the URL opens in
-        ' the default browser.
-        System.Diagnostics.Process.Start(strlblURLInfomation)
+        ' The URL opens in the default browser.
+        shellOpen(strlblURLInfomation)
     End Sub
 
     Private Sub btnHelpExit_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnHelpExit.Click
@@ -86,7 +85,7 @@ Public Class frmlaunchMain
         Dim p As System.Diagnostics.Process
 
         p = _
-            System.Diagnostics.Process.Start(strFile)
+            shellOpen(strFile)
     End Sub
 
     Private Sub openUpdateHistry()
@@ -125,6 +124,6 @@ Public Class frmlaunchMain
     End Sub
 
     Private Sub btnStartP2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStartP2.Click
-        launchApp("AlroLin")
+        launchApp(System.IO.Path.Combine(Application.StartupPath, "AlroLin.exe"))
     End Sub
 End Class

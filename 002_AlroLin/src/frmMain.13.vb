@@ -690,20 +690,20 @@ Partial Public Class frmMain
 
     Private Sub btnShowSendanExpAnc_Click(sender As Object, e As EventArgs)
         ' The file name is relative, so it is resolved against the current working directory and
-        ' opened by its associated application. Process.Start throws if the file is not found.
-        Call System.Diagnostics.Process.Start("せん断耐力説明.pdf")
+        ' opened by its associated application.
+        Call shellOpen("せん断耐力説明.pdf")
     End Sub
 
     Private Sub btnShowCalcFlow_Click(sender As Object, e As EventArgs) Handles btnShowCalcFlow.Click
-        Call System.Diagnostics.Process.Start("定着計算フロー.pdf")
+        Call shellOpen("定着計算フロー.pdf")
     End Sub
 
     Private Sub btnShowMageExpRc_Click(sender As Object, e As EventArgs) Handles btnShowMageExpRc.Click
-        Call System.Diagnostics.Process.Start("曲げ耐力説明.pdf")
+        Call shellOpen("曲げ耐力説明.pdf")
     End Sub
 
     Private Sub btnShowSendanExpRc_Click(sender As Object, e As EventArgs) Handles btnShowSendanExpRc.Click
-        Call System.Diagnostics.Process.Start("せん断耐力説明.pdf")
+        Call shellOpen("せん断耐力説明.pdf")
     End Sub
 
     Private Sub dgvColumnList_UserDeletingRow(sender As Object, e As DataGridViewRowCancelEventArgs) Handles dgvColumnList.UserDeletingRow

@@ -14,7 +14,7 @@ Partial Public Class frmMain
     Dim g_strDefaultHoopPitch As String = ""
     Dim g_lstErrFixLengthID As New List(Of Integer)
 
-    Dim m_bSepCorT As Boolean = True
+    Friend m_bSepCorT As Boolean = True
     Dim b_chkUltimate As Boolean = False
 
     Public Sub New()

@@ -10,12 +10,8 @@ Imports System.Runtime.InteropServices
 
 Module gCommon
 #Region "API関連"
-    ''' <summary>
-    ''' The A alias passes strings in the system ANSI code page, so characters outside it in paths
-    ''' or values do not survive the call.
-    ''' </summary>
-    Public Declare Function WritePrivateProfileString Lib "KERNEL32.DLL" Alias "WritePrivateProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpString As String, ByVal lpFileName As String) As Integer
-    Public Declare Function GetPrivateProfileString Lib "KERNEL32.DLL" Alias "GetPrivateProfileStringA" (ByVal lpAppName As String, ByVal lpKeyName As String, ByVal lpDefault As String, ByVal lpReturnedString As String, ByVal nSize As Integer, ByVal lpFileName As String) As Integer
+    ' WritePrivateProfileString and GetPrivateProfileString come from the KERNEL32 stand-in
+    ' (stubs/Kernel32), which reads and writes the ini file in managed code.
 
     Public Function GetIniString(ByVal ApName As String, ByVal KeyName As String, ByVal Defaults As String, ByVal Filename As String) As String
         Dim ReturnedString As String

@@ -42,6 +42,24 @@ Module gDefine
     Public Const C_CALC_RED2 As Integer = 1
     Public Const C_CALC_BLUE As Integer = 2
     Public Const C_CALC_BOTH As Integer = 3
+    Public Const C_RULE_R1 As Integer = C_CALC_RED1
+    Public Const C_RULE_R2 As Integer = C_CALC_RED2
+    Public Const C_RULE_HYP As Integer = C_CALC_BLUE
+
+    '圧縮・引張領域の設計 (nColumnCorT)
+    Public Const C_RECT_C_LINE As Integer = 1
+    Public Const C_RECT_T_LINE As Integer = 2
+
+    '柱位置 (0 中柱, 1 側柱, 2 隅柱, 3 独立柱)
+    Public Const C_CORNER_COLUMN As Integer = 2
+    Public Const C_INDEPENDENT_COLUMN As Integer = 3
+
+    '立上筋・帯筋の検定結果 (g_resultRCcolumnFixLength)
+    Public Enum convertReturnCode
+        OK = 0
+        Reinforcement_bar_over_False = -1
+        Horizontal_rebar_ratio_False = -2
+    End Enum
 
     ''' <summary>
     ''' Twips per pixel. There are 1440 twips per inch, so a 96 DPI screen gives 1440 / 96 = 15.

@@ -38,6 +38,17 @@ Module gSolutionCommon
         Return File.Exists(CStr(strFilename))
     End Function
 
+    ''' <summary>
+    ''' Opens a document or web page in the program set for it, as the Windows shell does; on
+    ''' Unix the name goes to xdg-open.
+    ''' </summary>
+    Function shellOpen(ByVal strName As String) As Process
+        If Environment.OSVersion.Platform = PlatformID.Unix Then
+            Return Process.Start(New ProcessStartInfo("xdg-open", """" & strName & """") With {.UseShellExecute = False})
+        End If
+        Return Process.Start(strName)
+    End Function
+
     '/////////////////////////////////////////////////////////////////////////////////
     '機能：ライセンスファイルの有無をチェック
     '///////////////////////////////////////////////////////////////////////////////
