@@ -124,6 +124,6 @@ Public Class frmlaunchMain
     End Sub
 
     Private Sub btnStartP2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnStartP2.Click
-        launchApp(System.IO.Path.Combine(Application.StartupPath, "AlroLin.exe"))
+        launchApp(System.IO.Path.Combine(m_strCurrentDir, "AlroLin.exe"))
     End Sub
 End Class

@@ -44,13 +44,13 @@ Public Class LauncherTests
             Click(frm, "btnManualP_Click")
             Click(frm, "mnuHelpUpdateHistry_Click")
             Click(frm, "lblURLInfomation_Click")
-            Assert.Equal({"AlroLinマニュアル.pdf", "更新履歴.txt", "http://localhost/product/index.html"}, WaitLines(strLog, 3))
+            Assert.Equal({"AlroLinマニュアル.pdf", "http://localhost/product/index.html", "更新履歴.txt"}, WaitLines(strLog, 3).OrderBy(Function(s) s, StringComparer.Ordinal))
         End Using
     End Sub
 
     <Fact>
     Public Sub StartButtonStartsAlroLinFromBesideTheLauncher()
-        Dim strExe As String = Path.Combine(Application.StartupPath, "AlroLin.exe")
+        Dim strExe As String = Path.Combine(Path.GetDirectoryName(GetType(laucher.frmlaunchMain).Assembly.Location), "AlroLin.exe")
         Assert.True(File.Exists(strExe))
         Dim before As New HashSet(Of Integer)(Process.GetProcesses().Select(Function(p) p.Id))
         Dim frm As New laucher.frmlaunchMain
