@@ -50,7 +50,7 @@ Partial Public Class frmMain
                 sWriter.WriteLine("YMark[" & nIndex & "]=" & dbTable1.Rows(i).Item("YMark"))
                 sWriter.WriteLine("PillarModel[" & nIndex & "]=" & dbTable1.Rows(i).Item("PillarModel"))
                 sWriter.WriteLine("PillarMaterial[" & nIndex & "]=" & dbTable1.Rows(i).Item("PillarMaterial"))
-                sWriter.WriteLine("CalreLinModel[" & nIndex & "]=" & dbTable1.Rows(i).Item("CalreLinModel"))
+                sWriter.WriteLine("NCBaseModel[" & nIndex & "]=" & dbTable1.Rows(i).Item("NCBaseModel"))
                 ' Remarks appears only when it is non-empty after chkNull, so a reader must treat
                 ' a missing Remarks[n] as blank.
                 If chkNull(dbTable1.Rows(i).Item("Remarks")) <> "" Then
