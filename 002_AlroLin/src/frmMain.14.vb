@@ -552,7 +552,7 @@ Partial Public Class frmMain
                             nRet = getNGShearStrength(m_sArrOneColumnPillarGraphList, dQd, dSt, dArm, dNum)
                     End Select
                     If nRet >= 0 Then
-                        frmFloorSlab.initForm(m_pillar.nCalcMode, dQd, dSt, dArm, dNum, m_nManagementID, nRet)
+                        frmFloorSlab.initForm(IIf(g_nClmNow = C_CLMRESNC_S, 1, 2), dQd, dSt, dArm, dNum, m_nManagementID, nRet)
                         frmFloorSlab.ShowDialog()
                         If frmFloorSlab.bResult Then
                             Call showColumnList(g_nRowNow)
