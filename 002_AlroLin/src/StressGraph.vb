@@ -319,6 +319,149 @@ Module StressGraph
         initNCCalc = True
     End Function
 
+    ''' <summary>
+    ''' Vertices N0 to the last of nACase (the …Q copies when bQ), the bolt-row depths from the compression
+    ''' edge (tension side first) and the bolts in each row, as initNCCalc sets them. False for a bolt count it
+    ''' does not handle.
+    ''' </summary>
+    Private Function getNCVertex(ByVal nBaseNumber As Integer, ByVal i As Integer, ByVal bQ As Boolean, ByRef dblN() As Double, ByRef dblL() As Double, ByRef nBolt() As Integer) As Boolean
+        Select Case nBaseNumber
+            Case 4
+                dblN = IIf(bQ, New Double() {m_ncN0Q(i), m_ncN1Q(i), m_ncN2Q(i), m_ncN3Q(i), m_ncN4Q(i), m_ncN5Q(i), m_ncN6Q(i)},
+                                New Double() {m_ncN0(i), m_ncN1(i), m_ncN2(i), m_ncN3(i), m_ncN4(i), m_ncN5(i), m_ncN6(i)})
+                dblL = {m_ncL1, m_ncL2}
+                nBolt = {2, 2}
+            Case 8
+                dblN = IIf(bQ, New Double() {m_ncN0Q(i), m_ncN1Q(i), m_ncN2Q(i), m_ncN3Q(i), m_ncN4Q(i), m_ncN5Q(i), m_ncN6Q(i), m_ncN7Q(i), m_ncN8Q(i), m_ncN9Q(i), m_ncN10Q(i)},
+                                New Double() {m_ncN0(i), m_ncN1(i), m_ncN2(i), m_ncN3(i), m_ncN4(i), m_ncN5(i), m_ncN6(i), m_ncN7(i), m_ncN8(i), m_ncN9(i), m_ncN10(i)})
+                dblL = {m_ncL1, m_ncL2, m_ncL3, m_ncL4}
+                nBolt = {2, 2, 2, 2}
+            Case 12
+                dblN = IIf(bQ, New Double() {m_ncN0Q(i), m_ncN1Q(i), m_ncN2Q(i), m_ncN3Q(i), m_ncN4Q(i), m_ncN5Q(i), m_ncN6Q(i), m_ncN7Q(i), m_ncN8Q(i), m_ncN9Q(i), m_ncN10Q(i), m_ncN11Q(i), m_ncN12Q(i)},
+                                New Double() {m_ncN0(i), m_ncN1(i), m_ncN2(i), m_ncN3(i), m_ncN4(i), m_ncN5(i), m_ncN6(i), m_ncN7(i), m_ncN8(i), m_ncN9(i), m_ncN10(i), m_ncN11(i), m_ncN12(i)})
+                dblL = {m_ncL1, m_ncL2, m_ncL3, m_ncL4, m_ncL5}
+                nBolt = {3, 2, 2, 2, 3}
+            Case Else
+                Return False
+        End Select
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' Stage of dblNvalue: the first k with N > N(k), scanned downwards as in calcPillarStressMomentQValue;
+    ''' 0 above N0 or at and below the last vertex.
+    ''' </summary>
+    Private Function getNCStage(ByVal dblN() As Double, ByVal dblNvalue As Double) As Integer
+        Dim k As Integer
+
+        If dblNvalue > dblN(0) Then Return 0
+        For k = 1 To UBound(dblN)
+            If dblNvalue > dblN(k) Then Return k
+        Next
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Allowable moment [kN·m] of the NC base at axial force dblNvalue [kN] for nACase (0 long, 1 short,
+    ''' 2 ultimate); 0 outside m_ncN0 to the last vertex.
+    ''' Inferred from initNCCalc: its vertices bound a rigid-plastic stage sequence, the bearing block (depth x
+    ''' from the compression edge) shrinking to the next bolt row (odd steps), then that row's bolts yielding
+    ''' with the block held there (even steps). Bearing is the 2/3-power law up to the zero vertex (N3, N5, N7
+    ''' for 4, 8, 12 bolts) and the linear x/D law from it on, the stage containing N = 0 being split there.
+    ''' Assumed: moments about the base centre, block resultant at x/2, row levers L - D/2.
+    ''' </summary>
+    Public Function calcNCMoment(ByVal nACase As Integer, ByVal dblNvalue As Double) As Double
+        Dim dblN() As Double = Nothing
+        Dim dblL() As Double = Nothing
+        Dim nBolt() As Integer = Nothing
+        Dim k As Integer
+        Dim nStep As Integer
+        Dim j As Integer
+        Dim bLinear As Boolean
+        Dim dD As Double
+        Dim dblX As Double
+        Dim dblC As Double
+        Dim dblT As Double
+        Dim dblS As Double
+        Dim dblMe As Double
+
+        If Not getNCVertex(m_pNCModel.nBaseNumber, nACase, False, dblN, dblL, nBolt) Then Return 0
+        k = getNCStage(dblN, dblNvalue)
+        If k = 0 Then Return 0
+
+        dD = Valdbl(m_pNCModel.strDValue)
+        bLinear = k > m_pNCModel.nBaseNumber / 2 + 1
+        nStep = IIf(bLinear, k - 1, k)
+
+        ' Rows already yielded: tension dblS and its moment dblMe.
+        For j = 0 To (nStep - 1) \ 2 - 1
+            dblS = dblS + nBolt(j) * m_ncT(nACase)
+            dblMe = dblMe + nBolt(j) * m_ncT(nACase) * (dblL(j) - dD / 2)
+        Next
+        j = (nStep - 1) \ 2
+
+        If nStep Mod 2 = 0 Then
+            ' Row j yields: block held at its row, C fixed, the row takes the rest of N.
+            dblX = dblL(j)
+            dblC = IIf(bLinear, dblX / dD * m_ncN0(nACase), Min(Pow(dblX / dD, 2 / 3) * m_ncN0(nACase), m_dF30(nACase) * dD * dblX / 1000))
+            dblT = Min(Max(dblC - dblS - dblNvalue, 0), nBolt(j) * m_ncT(nACase))
+            dblMe = dblMe + dblT * (dblL(j) - dD / 2)
+        Else
+            ' Block shrinks: C = N + yielded tension, x from the inverse of the bearing law.
+            dblC = dblNvalue + dblS
+            dblX = IIf(bLinear, dD * dblC / m_ncN0(nACase), Max(dD * Pow(dblC / m_ncN0(nACase), 1.5), 1000 * dblC / (m_dF30(nACase) * dD)))
+        End If
+
+        calcNCMoment = (dblC * (dD - dblX) / 2 + dblMe) / 1000
+    End Function
+
+    ''' <summary>
+    ''' Stage intCalcFlg of dblNvalue (0 outside the range) and the shear capacities [kN] the caller compares
+    ''' Q with: dblQAvalue1 friction ("OK-F"), dblQAvalue2 anchor-bolt shear ("OK-A").
+    ''' The stage is scanned on the …Q vertices, which nothing else reads (they keep the 2/3-power bearing
+    ''' while it is positive, so a compression-side row counts as pulled, 引 at frmMain's 4/6/8, as soon as
+    ''' that block has passed it). Bolt tensions: yielded rows n·T, the yielding row the step from the previous
+    ''' vertex, scaled by |M/Ma| towards the share of pure tension max(0, -N)/bolts at M = 0.
+    ''' Assumed (no data in the code): friction 0.4 × bearing force N + ΣT; bolt shear T/√3 per bolt reduced
+    ''' by √(1 - (t/T)²) for its tension.
+    ''' </summary>
+    Public Sub calcNCQvalue(ByVal nBaseNumber As Integer, ByVal nACase As Integer, ByRef intCalcFlg As Integer, ByVal dblNvalue As Double, ByVal dblMvalue As Double, ByVal dblMAvalue As Double, ByRef dblQAvalue1 As Double, ByRef dblQAvalue2 As Double)
+        Dim dblN() As Double = Nothing
+        Dim dblL() As Double = Nothing
+        Dim nBolt() As Integer = Nothing
+        Dim nStep As Integer
+        Dim j As Integer
+        Dim dblR As Double
+        Dim dblT As Double
+        Dim dblTy As Double
+        Dim dblC As Double
+
+        intCalcFlg = 0
+        dblQAvalue1 = 0
+        dblQAvalue2 = 0
+        If Not getNCVertex(nBaseNumber, nACase, True, dblN, dblL, nBolt) Then Exit Sub
+        intCalcFlg = getNCStage(dblN, dblNvalue)
+        If intCalcFlg = 0 Then Exit Sub
+
+        nStep = IIf(intCalcFlg > nBaseNumber / 2 + 1, intCalcFlg - 1, intCalcFlg)
+        dblR = IIf(dblMAvalue = 0, 1, Min(1, Abs(dblMvalue / dblMAvalue)))
+        dblC = dblNvalue
+        For j = 0 To UBound(nBolt)
+            dblTy = nBolt(j) * m_ncT(nACase)
+            If j < (nStep - 1) \ 2 Then
+                dblT = dblTy
+            ElseIf j = (nStep - 1) \ 2 And nStep Mod 2 = 0 Then
+                dblT = Min(dblN(intCalcFlg - 1) - dblNvalue, dblTy)
+            Else
+                dblT = 0
+            End If
+            dblT = dblR * dblT + (1 - dblR) * nBolt(j) * Max(0, -dblNvalue) / nBaseNumber
+            dblC = dblC + dblT
+            dblQAvalue2 = dblQAvalue2 + dblTy / Sqrt(3) * Sqrt(Max(0, 1 - Pow(dblT / dblTy, 2)))
+        Next
+        dblQAvalue1 = 0.4 * Max(dblC, 0)
+    End Sub
+
 
     Public Sub subDrawNCGraph(ByRef objGin As fzGraph, ByVal objPic As PictureBox, ByVal nXY As Integer)
         Dim i As Integer
