@@ -97,9 +97,9 @@ Partial Class frmAskCalcMode
         '
         'btnOK
         '
-        Me.btnOK.Location = New System.Drawing.Point(132, 100)
+        Me.btnOK.Location = New System.Drawing.Point(120, 100)
         Me.btnOK.Name = "btnOK"
-        Me.btnOK.Size = New System.Drawing.Size(69, 21)
+        Me.btnOK.Size = New System.Drawing.Size(75, 23)
         Me.btnOK.TabIndex = 3
         Me.btnOK.Text = "OK"
         Me.btnOK.UseVisualStyleBackColor = True
@@ -107,9 +107,9 @@ Partial Class frmAskCalcMode
         'btnCancel
         '
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Location = New System.Drawing.Point(207, 100)
+        Me.btnCancel.Location = New System.Drawing.Point(201, 100)
         Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(69, 21)
+        Me.btnCancel.Size = New System.Drawing.Size(75, 23)
         Me.btnCancel.TabIndex = 4
         Me.btnCancel.Text = "キャンセル"
         Me.btnCancel.UseVisualStyleBackColor = True

@@ -31,9 +31,9 @@ Partial Class frmConvMessage
         '
         'btnYes
         '
-        Me.btnYes.Location = New System.Drawing.Point(221, 78)
+        Me.btnYes.Location = New System.Drawing.Point(215, 78)
         Me.btnYes.Name = "btnYes"
-        Me.btnYes.Size = New System.Drawing.Size(69, 21)
+        Me.btnYes.Size = New System.Drawing.Size(75, 23)
         Me.btnYes.TabIndex = 0
         Me.btnYes.Text = "はい"
         Me.btnYes.UseVisualStyleBackColor = True
@@ -43,7 +43,7 @@ Partial Class frmConvMessage
         Me.btnNo.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnNo.Location = New System.Drawing.Point(296, 78)
         Me.btnNo.Name = "btnNo"
-        Me.btnNo.Size = New System.Drawing.Size(69, 21)
+        Me.btnNo.Size = New System.Drawing.Size(75, 23)
         Me.btnNo.TabIndex = 1
         Me.btnNo.Text = "いいえ"
         Me.btnNo.UseVisualStyleBackColor = True

@@ -71,10 +71,10 @@ Partial Class frmImportOption
         '
         'lblFilePath
         '
-        Me.lblFilePath.AutoEllipsis = True
+        Me.lblFilePath.AutoSize = True
         Me.lblFilePath.Location = New System.Drawing.Point(8, 18)
         Me.lblFilePath.Name = "lblFilePath"
-        Me.lblFilePath.Size = New System.Drawing.Size(344, 12)
+        Me.lblFilePath.Size = New System.Drawing.Size(65, 12)
         Me.lblFilePath.TabIndex = 0
         Me.lblFilePath.Text = "ファイル："
         '
@@ -302,9 +302,9 @@ Partial Class frmImportOption
         '
         'btnOK
         '
-        Me.btnOK.Location = New System.Drawing.Point(218, 366)
+        Me.btnOK.Location = New System.Drawing.Point(216, 366)
         Me.btnOK.Name = "btnOK"
-        Me.btnOK.Size = New System.Drawing.Size(73, 22)
+        Me.btnOK.Size = New System.Drawing.Size(75, 23)
         Me.btnOK.TabIndex = 7
         Me.btnOK.Text = "OK"
         Me.btnOK.UseVisualStyleBackColor = True
@@ -312,9 +312,9 @@ Partial Class frmImportOption
         'btnCancel
         '
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnCancel.Location = New System.Drawing.Point(299, 366)
+        Me.btnCancel.Location = New System.Drawing.Point(297, 366)
         Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(73, 22)
+        Me.btnCancel.Size = New System.Drawing.Size(75, 23)
         Me.btnCancel.TabIndex = 8
         Me.btnCancel.Text = "キャンセル"
         Me.btnCancel.UseVisualStyleBackColor = True

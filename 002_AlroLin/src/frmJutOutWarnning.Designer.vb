@@ -68,9 +68,9 @@ Partial Class frmJutOutWarnning
         'btnClose
         '
         Me.btnClose.DialogResult = System.Windows.Forms.DialogResult.Cancel
-        Me.btnClose.Location = New System.Drawing.Point(350, 100)
+        Me.btnClose.Location = New System.Drawing.Point(344, 100)
         Me.btnClose.Name = "btnClose"
-        Me.btnClose.Size = New System.Drawing.Size(69, 21)
+        Me.btnClose.Size = New System.Drawing.Size(75, 23)
         Me.btnClose.TabIndex = 4
         Me.btnClose.Text = "閉じる"
         Me.btnClose.UseVisualStyleBackColor = True
