@@ -688,10 +688,10 @@ Partial Public Class frmMain
         Call addDGVRowClm(objDGV, "", "終局 R", nEndClm)
         objDGV.AllowUserToAddRows = False
 
-        ' Row 0 and column 0 are hidden by zero size and Visible = False, so visible data starts
-        ' at index 1.
+        ' Row 0 and column 0 are hidden by minimum size and Visible = False, so visible data starts
+        ' at index 1 (Mono refuses a width below MinimumWidth).
         objDGV.Rows(0).Height = 0
-        objDGV.Columns(0).Width = 0
+        objDGV.Columns(0).Width = objDGV.Columns(0).MinimumWidth
         objDGV.Rows(0).Visible = False
         objDGV.Columns(0).Visible = False
 

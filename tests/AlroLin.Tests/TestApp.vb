@@ -17,9 +17,12 @@ Friend Module TestApp
                               BindingFlags.Instance Or BindingFlags.Static Or BindingFlags.OptionalParamBinding, Nothing, target, args)
     End Function
 
-    ''' <summary>Reads or sets a private field of the main window (or of another form).</summary>
+    ''' <summary>Reads a private field, constant or property of the main window (or of another form).</summary>
     Friend Function Field(ByVal obj As Object, ByVal strName As String) As Object
-        Return obj.GetType().GetField(strName, BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(obj)
+        Const flags As BindingFlags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance Or BindingFlags.Static
+        Dim f As FieldInfo = obj.GetType().GetField(strName, flags)
+        If f IsNot Nothing Then Return f.GetValue(obj)
+        Return obj.GetType().GetProperty(strName, flags).GetValue(obj)
     End Function
 
     ''' <summary>
