@@ -60,12 +60,16 @@ Public Class OleDbCommand
     Public ReadOnly Property Parameters As New OleDbParameterCollection
 
     Public Function ExecuteNonQuery() As Integer
-        Return Prepare().ExecuteNonQuery()
+        Using sc = Prepare()
+            Return sc.ExecuteNonQuery()
+        End Using
     End Function
 
     ''' <summary>NULL gives DBNull and no row gives Nothing, as with Jet.</summary>
     Public Function ExecuteScalar() As Object
-        Return Prepare().ExecuteScalar()
+        Using sc = Prepare()
+            Return sc.ExecuteScalar()
+        End Using
     End Function
 
     Public Function ExecuteReader() As IDataReader
@@ -116,7 +120,9 @@ Public Class OleDbDataAdapter
         Dim bOpen As Boolean = Not cn.IsOpen
         If bOpen Then cn.Open()
         Try
-            Return fnFill(New SqliteDataAdapter(SelectCommand.Prepare()))
+            Using da As New SqliteDataAdapter(SelectCommand.Prepare())
+                Return fnFill(da)
+            End Using
         Finally
             If bOpen Then cn.Close()
         End Try
