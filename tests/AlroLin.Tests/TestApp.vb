@@ -68,4 +68,20 @@ Friend Module TestApp
         Invoke(m_frm, "enableColumnEdit", 0)
         Return m_frm
     End Function
+
+    ''' <summary>
+    ''' Shows the started main window for a try or a test. Its Load handler (DoInitApp, which
+    ''' begins with the licence check) is taken off first, since Main() has done the rest.
+    ''' </summary>
+    Friend Function Show() As AlroLin.frmMain
+        Dim frm As AlroLin.frmMain = Main()
+        If Not frm.Visible Then
+            Dim key As Object = GetType(Form).GetField("LoadEvent", BindingFlags.Static Or BindingFlags.NonPublic).GetValue(Nothing)
+            Dim events As System.ComponentModel.EventHandlerList = GetType(System.ComponentModel.Component).GetProperty("Events", BindingFlags.Instance Or BindingFlags.NonPublic).GetValue(frm)
+            events.RemoveHandler(key, events(key))
+            frm.Show()
+            Application.DoEvents()
+        End If
+        Return frm
+    End Function
 End Module
