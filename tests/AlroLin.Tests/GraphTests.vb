@@ -19,19 +19,41 @@ Public Class GraphTests
         Return If(x1 < 0, Rectangle.Empty, Rectangle.FromLTRB(x0, y0, x1 + 1, y1 + 1))
     End Function
 
+    ' The drawing fills the picture in one direction and is centred in both, text included.
+    Private Shared Sub assertFitted(ByVal img As Image)
+        Dim r = ink(img)
+        Assert.True(r.Width >= img.Width * 0.95 OrElse r.Height >= img.Height * 0.95, r.ToString())
+        Assert.InRange(r.Left - (img.Width - r.Right), -6, 6)
+        Assert.InRange(r.Top - (img.Height - r.Bottom), -6, 6)
+    End Sub
+
+    ' An NC base with 4 bolts on a 600 pedestal.
+    Private Shared Function column() As frmMain
+        Dim frm = TestApp.Main()
+        gDefine.m_Env.dFcValue = 24
+        With gDefine.m_pNCModel
+            .nBaseNumber = 4 : .strDValue = "600" : .strd1Value = "400" : .strd2Value = "0" : .strNCBoltSize = "24"
+            .strTyValue = "180" : .strTuValue = "216" : .dCoverConcrete = 40
+        End With
+        With gDefine.m_pillar
+            .dPillarSize = 600 : .strReinforcementRadius = "22" : .strHoopRadius = "13" : .nReinforcementNumberX = 4
+            .strPillarModel = "□-400x400x12" : .strPillarMaterial = "BCR295" : .strNCBaseModel = "PS-400-4-27"
+        End With
+        gDefine.m_nCalcEntryLevel = 2
+        Return frm
+    End Function
+
     <Fact>
-    Public Sub PillarPlanBitmapIsFittedAndCentred()
-        ' frmPrint.drawBMPPillar: plan with its dimension text, fitted into a 200 x 200 bitmap
-        Dim bmp As New Bitmap(200, 200)
-        Dim gin As fzGraph = Nothing
-        gCommon.initGraph(gin, bmp)
-        gDefine.m_pNCModel.nBaseNumber = 4
-        gCommon.drawPillarPlan(gin, 600, 500, 300, 300, 24, 22, 4, 66.49, 13, 19.5, 40)
-        gin.BMPMoveHome(bmp)
-        Dim r = ink(bmp)
-        Assert.True(r.Width >= 190 OrElse r.Height >= 190, r.ToString())
-        Assert.InRange(r.Left - (200 - r.Right), -4, 4)
-        Assert.InRange(r.Top - (200 - r.Bottom), -4, 4)
+    Public Sub PedestalPlanAndStressGraphAreFittedIntoTheirPictures()
+        Dim frm = column()
+        TestApp.Invoke(frm, "drawPillar")
+        assertFitted(frm.picPillarPlan.Image)
+        TestApp.Invoke(frm, "calcOneColumn_NCBaseStress", True)
+        Dim b As Bitmap = frm.picNCBaseGraph.Image
+        assertFitted(b)
+        ' the frame's left edge (first line longer than half the height) leaves room for the tick labels
+        Dim x0 = Enumerable.Range(0, b.Width).First(Function(x) Enumerable.Range(0, b.Height).Count(Function(y) b.GetPixel(x, y).GetBrightness() < 0.6) > b.Height / 2)
+        Assert.InRange(x0, 20, b.Width / 4)
     End Sub
 
     <Fact>
