@@ -137,9 +137,9 @@ Partial Class frmDispKeyPlan
         'btnHome
         '
         Me.btnHome.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnHome.Location = New System.Drawing.Point(631, 463)
+        Me.btnHome.Location = New System.Drawing.Point(631, 455)
         Me.btnHome.Name = "btnHome"
-        Me.btnHome.Size = New System.Drawing.Size(47, 41)
+        Me.btnHome.Size = New System.Drawing.Size(47, 49)
         Me.btnHome.TabIndex = 4
         Me.btnHome.Text = "全図"
         Me.btnHome.UseVisualStyleBackColor = True
@@ -147,9 +147,9 @@ Partial Class frmDispKeyPlan
         'btnZoomIn
         '
         Me.btnZoomIn.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnZoomIn.Location = New System.Drawing.Point(584, 463)
+        Me.btnZoomIn.Location = New System.Drawing.Point(581, 455)
         Me.btnZoomIn.Name = "btnZoomIn"
-        Me.btnZoomIn.Size = New System.Drawing.Size(44, 19)
+        Me.btnZoomIn.Size = New System.Drawing.Size(47, 23)
         Me.btnZoomIn.TabIndex = 2
         Me.btnZoomIn.Text = "拡大"
         Me.btnZoomIn.UseVisualStyleBackColor = True
@@ -157,9 +157,9 @@ Partial Class frmDispKeyPlan
         'btnZoomOut
         '
         Me.btnZoomOut.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnZoomOut.Location = New System.Drawing.Point(584, 485)
+        Me.btnZoomOut.Location = New System.Drawing.Point(581, 481)
         Me.btnZoomOut.Name = "btnZoomOut"
-        Me.btnZoomOut.Size = New System.Drawing.Size(44, 19)
+        Me.btnZoomOut.Size = New System.Drawing.Size(47, 23)
         Me.btnZoomOut.TabIndex = 3
         Me.btnZoomOut.Text = "縮小"
         Me.btnZoomOut.UseVisualStyleBackColor = True
@@ -169,7 +169,7 @@ Partial Class frmDispKeyPlan
         Me.btnExcel.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.btnExcel.Location = New System.Drawing.Point(504, 167)
         Me.btnExcel.Name = "btnExcel"
-        Me.btnExcel.Size = New System.Drawing.Size(168, 21)
+        Me.btnExcel.Size = New System.Drawing.Size(168, 23)
         Me.btnExcel.TabIndex = 5
         Me.btnExcel.Text = "Excel出力"
         Me.btnExcel.UseVisualStyleBackColor = True
@@ -177,9 +177,9 @@ Partial Class frmDispKeyPlan
         'btnClose
         '
         Me.btnClose.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
-        Me.btnClose.Location = New System.Drawing.Point(603, 510)
+        Me.btnClose.Location = New System.Drawing.Point(603, 509)
         Me.btnClose.Name = "btnClose"
-        Me.btnClose.Size = New System.Drawing.Size(75, 22)
+        Me.btnClose.Size = New System.Drawing.Size(75, 23)
         Me.btnClose.TabIndex = 6
         Me.btnClose.Text = "閉じる"
         Me.btnClose.UseVisualStyleBackColor = True

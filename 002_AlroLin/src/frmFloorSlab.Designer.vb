@@ -312,7 +312,7 @@ Partial Class frmFloorSlab
         '
         Me.btnPrint.Location = New System.Drawing.Point(12, 352)
         Me.btnPrint.Name = "btnPrint"
-        Me.btnPrint.Size = New System.Drawing.Size(77, 20)
+        Me.btnPrint.Size = New System.Drawing.Size(77, 23)
         Me.btnPrint.TabIndex = 8
         Me.btnPrint.Text = "印刷"
         Me.btnPrint.UseVisualStyleBackColor = True
@@ -321,7 +321,7 @@ Partial Class frmFloorSlab
         '
         Me.btnOK.Location = New System.Drawing.Point(228, 352)
         Me.btnOK.Name = "btnOK"
-        Me.btnOK.Size = New System.Drawing.Size(77, 20)
+        Me.btnOK.Size = New System.Drawing.Size(77, 23)
         Me.btnOK.TabIndex = 9
         Me.btnOK.Text = "OK"
         Me.btnOK.UseVisualStyleBackColor = True
@@ -331,7 +331,7 @@ Partial Class frmFloorSlab
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancel.Location = New System.Drawing.Point(311, 352)
         Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(77, 20)
+        Me.btnCancel.Size = New System.Drawing.Size(77, 23)
         Me.btnCancel.TabIndex = 10
         Me.btnCancel.Text = "キャンセル"
         Me.btnCancel.UseVisualStyleBackColor = True
@@ -341,7 +341,7 @@ Partial Class frmFloorSlab
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(400, 384)
+        Me.ClientSize = New System.Drawing.Size(400, 387)
         Me.ControlBox = False
         Me.Controls.Add(Me.btnCancel)
         Me.Controls.Add(Me.btnOK)

@@ -36,7 +36,7 @@ Partial Class frmKeyLabelList
         '
         Me.btnOK.Location = New System.Drawing.Point(168, 375)
         Me.btnOK.Name = "btnOK"
-        Me.btnOK.Size = New System.Drawing.Size(77, 20)
+        Me.btnOK.Size = New System.Drawing.Size(77, 23)
         Me.btnOK.TabIndex = 4
         Me.btnOK.Text = "OK"
         Me.btnOK.UseVisualStyleBackColor = True
@@ -46,7 +46,7 @@ Partial Class frmKeyLabelList
         Me.btnCancel.DialogResult = System.Windows.Forms.DialogResult.Cancel
         Me.btnCancel.Location = New System.Drawing.Point(251, 375)
         Me.btnCancel.Name = "btnCancel"
-        Me.btnCancel.Size = New System.Drawing.Size(77, 20)
+        Me.btnCancel.Size = New System.Drawing.Size(77, 23)
         Me.btnCancel.TabIndex = 5
         Me.btnCancel.Text = "キャンセル"
         Me.btnCancel.UseVisualStyleBackColor = True
@@ -100,7 +100,7 @@ Partial Class frmKeyLabelList
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 12.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.CancelButton = Me.btnCancel
-        Me.ClientSize = New System.Drawing.Size(340, 405)
+        Me.ClientSize = New System.Drawing.Size(340, 410)
         Me.ControlBox = False
         Me.Controls.Add(Me.dgvLabelY)
         Me.Controls.Add(Me.dgvLabelX)
