@@ -601,7 +601,7 @@ Partial Public Class frmMain
         strSQL = strSQL & ") VALUES ("
         strSQL = strSQL & nManagementID.ToString & " ,"
         ' The value order must mirror the column list above. For each direction there are 7 axial
-        ' values (grid column 3), then 7 moment values (column 4), then 7 shear values (column 8).
+        ' values (grid column 3), then 7 moment values (column 4), then 7 shear values (column 6).
         ' X reads rows 3 to 9 and Y reads rows 10 to 16 through nPlus = 7. That gives 1 + 42
         ' values in all.
         For X = 0 To 1
@@ -636,7 +636,7 @@ Partial Public Class frmMain
             nRow = 9 + nPlus
             strSQL = strSQL & Val(objDGV(Y, nRow).Value).ToString & "," '曲げによる必要面積　保有水平（2）
 
-            Y = 8 : nRow = 3 + nPlus
+            Y = 6 : nRow = 3 + nPlus
             strSQL = strSQL & Val(objDGV(Y, nRow).Value).ToString & "," 'せん断による必要面積　長期
             nRow = 4 + nPlus
             strSQL = strSQL & Val(objDGV(Y, nRow).Value).ToString & "," 'せん断による必要面積　地震時
