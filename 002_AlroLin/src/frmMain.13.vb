@@ -457,7 +457,8 @@ Partial Public Class frmMain
         'NC基礎応力グラフグループボックススタイル取得
         If Not dgvNCBaseGraphList(nClm, nRow).ReadOnly Then
 
-            Dim strValue As String = dgvNCBaseGraphList(nClm, nRow).Value
+            ' The edited value: Mono raises CellValidated before it stores the edit in Value.
+            Dim strValue As String = dgvNCBaseGraphList(nClm, nRow).EditedFormattedValue
 
             If strValue <> "" Then
                 'グリッド入力値を数値に変換後、文字列調整
@@ -729,7 +730,8 @@ Partial Public Class frmMain
         Dim nClm As Integer
         Call getSelectedCell(dgvPillarGraphList, nClm, nRow)
         If Not dgvPillarGraphList(nClm, nRow).ReadOnly Then
-            Dim strValue As String = dgvPillarGraphList(nClm, nRow).Value
+            ' The edited value: Mono raises CellValidated before it stores the edit in Value.
+            Dim strValue As String = dgvPillarGraphList(nClm, nRow).EditedFormattedValue
             If strValue <> "" Then
                 dgvPillarGraphList(nClm, nRow).Value = Val(strValue).ToString("0.00")
                 ' The value is normalised to two decimals before the comparison, so an unchanged
