@@ -540,15 +540,15 @@ Module gDefine
     Public Const PR_MARGIN As Integer = 19
 
     '印刷領域と用紙サイズ
-    Public m_dPrOffX As Double = 19
-    Public m_dPrOffY As Double = m_dPaper_H - 15
-    Public m_dPrRight As Integer = CInt(m_dPaper_W - 38)
-    Public m_dPrBottom As Integer = CInt(m_dPrOffY - 19)
     ''' <summary>
     ''' Paper size in mm: 297 x 210, which is A4 portrait.
     ''' </summary>
     Public m_dPaper_H As Double = 297
     Public m_dPaper_W As Double = 210
+    Public m_dPrOffX As Double = 19
+    Public m_dPrOffY As Double = m_dPaper_H - 15
+    Public m_dPrRight As Integer = CInt(m_dPaper_W - 38)
+    Public m_dPrBottom As Integer = CInt(m_dPrOffY - 19)
 
     '詳細表示の時の縮小率用 ex) 文字の大きさetc
 
