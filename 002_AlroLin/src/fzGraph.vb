@@ -37,7 +37,7 @@ Namespace Global.CTFZSYS
             Public nKind As Integer
             Public x1, y1, x2, y2, r, sa, sw As Double
             Public nType, nColor, nID, nBase As Integer
-            Public dWidth, dHeight, dAng, dTextW, dTextH As Double
+            Public dWidth, dHeight, dAng, dTextW, dTextH As Double   'dTextH: フォントの行の高さ（文字高さの枠に中央合わせ）
             Public strFont, strText As String
             Public img As Image
         End Class
@@ -62,6 +62,15 @@ Namespace Global.CTFZSYS
             Dim f As StringFormat = CType(StringFormat.GenericTypographic.Clone(), StringFormat)
             f.FormatFlags = f.FormatFlags Or StringFormatFlags.MeasureTrailingSpaces Or StringFormatFlags.NoWrap
             makeFormat = f
+        End Function
+
+        '「ＭＳ ゴシック」の無い環境(Mono)では、表の桁が合うよう半角が全角の半分の等幅フォントで代用する
+        Private Shared Function makeFont(ByVal strFont As String, ByVal em As Single) As Font
+            makeFont = New Font(strFont, em, GraphicsUnit.World)
+            If makeFont.Name <> strFont Then
+                makeFont.Dispose()
+                makeFont = New Font("Noto Sans Mono CJK JP", em, GraphicsUnit.World)
+            End If
         End Function
 
         Public Sub setGFunc(ByVal fc As AlroLin.fzFunc)
@@ -150,7 +159,7 @@ Namespace Global.CTFZSYS
             en.x1 = x : en.y1 = y : en.strFont = strFont : en.dHeight = dHeight
             en.dAng = CDbl(strAngle) : en.nBase = nBase : en.strText = strText
             'em 100 で測った大きさを高さに比例させる
-            Using f As Font = New Font(strFont, 100, GraphicsUnit.World)
+            Using f As Font = makeFont(strFont, 100)
                 Dim sz As SizeF = m_gMeasure.MeasureString(strText, f, PointF.Empty, m_fmt)
                 en.dTextW = sz.Width / 100 * dHeight
                 en.dTextH = sz.Height / 100 * dHeight
@@ -294,7 +303,7 @@ Namespace Global.CTFZSYS
                         getTextOffset(en, ox, oy)
                         Dim c As Double = Math.Cos(en.dAng * Math.PI / 180), s As Double = Math.Sin(en.dAng * Math.PI / 180)
                         For Each p As Double() In New Double()() {New Double() {ox, oy}, New Double() {ox + en.dTextW, oy}, _
-                                New Double() {ox, oy - en.dTextH}, New Double() {ox + en.dTextW, oy - en.dTextH}}
+                                New Double() {ox, oy - en.dHeight}, New Double() {ox + en.dTextW, oy - en.dHeight}}
                             addPoint(en.x1 + p(0) * c - p(1) * s, en.y1 + p(0) * s + p(1) * c, x0, y0, x1, y1)
                         Next
                     Case K_IMAGE
@@ -310,13 +319,13 @@ Namespace Global.CTFZSYS
             x1 = Math.Max(x1, x) : y1 = Math.Max(y1, y)
         End Sub
 
-        'テキストの左上隅の、基点からの位置（world, 回転前）
+        'テキスト枠（幅 × 文字高さ）の左上隅の、基点からの位置（world, 回転前）
         Private Sub getTextOffset(ByVal en As fzEntity, ByRef ox As Double, ByRef oy As Double)
             Dim nCol As Integer = (en.nBase - 1) Mod 3
             Dim nRow As Integer = (en.nBase - 1) \ 3
             If en.nBase < 1 OrElse en.nBase > 9 Then nCol = 1 : nRow = 2
             ox = -en.dTextW * nCol / 2
-            oy = en.dTextH * nRow / 2
+            oy = en.dHeight * nRow / 2
         End Sub
 #End Region
 
@@ -330,11 +339,14 @@ Namespace Global.CTFZSYS
             Dim g As Graphics = e.Graphics
             Dim st As Drawing2D.GraphicsState = g.Save()
             g.PageUnit = GraphicsUnit.Display
-            drawAll(g, 100 / 25.4, 0, e.PageBounds.Height, True)
+            'Mono の印刷面(PostScript, 表示範囲が空)は文字の大きさと位置だけを 1/100 inch でなく point で描くため 0.72 倍する
+            Dim dTextK As Double = 1
+            If Type.GetType("Mono.Runtime") IsNot Nothing AndAlso g.VisibleClipBounds.IsEmpty Then dTextK = 0.72
+            drawAll(g, 100 / 25.4, 0, e.PageBounds.Height, True, dTextK)
             g.Restore(st)
         End Sub
 
-        Private Sub drawAll(ByVal g As Graphics, ByVal s As Double, ByVal ox As Double, ByVal oy As Double, ByVal bPaper As Boolean)
+        Private Sub drawAll(ByVal g As Graphics, ByVal s As Double, ByVal ox As Double, ByVal oy As Double, ByVal bPaper As Boolean, Optional ByVal dTextK As Double = 1)
             g.SmoothingMode = Drawing2D.SmoothingMode.AntiAlias
             g.TextRenderingHint = Drawing.Text.TextRenderingHint.AntiAlias
             For Each en As fzEntity In m_lst
@@ -364,8 +376,9 @@ Namespace Global.CTFZSYS
                         Dim gs As Drawing2D.GraphicsState = g.Save()
                         g.TranslateTransform(px, py)
                         g.RotateTransform(CSng(-en.dAng))
-                        Using f As Font = New Font(en.strFont, CSng(em), GraphicsUnit.World), b As New SolidBrush(cl)
-                            g.DrawString(en.strText, f, b, CSng(tx * s), CSng(-ty * s), m_fmt)
+                        If dTextK <> 1 Then g.ScaleTransform(CSng(dTextK), CSng(dTextK))
+                        Using f As Font = makeFont(en.strFont, CSng(em)), b As New SolidBrush(cl)
+                            g.DrawString(en.strText, f, b, CSng(tx * s), CSng((-ty - (en.dTextH - en.dHeight) / 2) * s), m_fmt)
                         End Using
                         g.Restore(gs)
                     Case K_IMAGE

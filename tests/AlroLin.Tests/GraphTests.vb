@@ -19,12 +19,12 @@ Public Class GraphTests
         Return If(x1 < 0, Rectangle.Empty, Rectangle.FromLTRB(x0, y0, x1 + 1, y1 + 1))
     End Function
 
-    ' The drawing fills the picture in one direction and is centred in both, text included.
+    ' The drawing fills the picture in one direction and is centred in both (within blank glyph space), text included.
     Private Shared Sub assertFitted(ByVal img As Image)
         Dim r = ink(img)
         Assert.True(r.Width >= img.Width * 0.95 OrElse r.Height >= img.Height * 0.95, r.ToString())
-        Assert.InRange(r.Left - (img.Width - r.Right), -6, 6)
-        Assert.InRange(r.Top - (img.Height - r.Bottom), -6, 6)
+        Assert.InRange(r.Left - (img.Width - r.Right), -10, 10)
+        Assert.InRange(r.Top - (img.Height - r.Bottom), -10, 10)
     End Sub
 
     ' An NC base with 4 bolts on a 600 pedestal.
