@@ -43,7 +43,7 @@ Partial Public Class frmPrint
 	End Sub
 
 	Private Sub PRaddText(ByVal nx1 As Double, ByVal ny1 As Double, ByVal moji As String, _
-				Optional ByVal nBase As Integer = 8, Optional ByVal dHt As Integer = 3)
+				Optional ByVal nBase As Integer = 7, Optional ByVal dHt As Integer = 3)
 		Dim fontName As String = "ＭＳ ゴシック"
 		Dim rotate As Double = 0	'回転角度
 		' x is added to the print offset and y is subtracted from it, so callers give y counted

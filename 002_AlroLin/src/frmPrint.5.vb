@@ -373,6 +373,269 @@ Partial Public Class frmPrint
     End Sub
 
     ''' <summary>
+    ''' Page header shared by the column-base and pillar sheets: page number, title and date, file
+    ''' name, then the identification rows of the column. nTop comes back as the y of the last row
+    ''' drawn; nOffYItem is the row pitch.
+    ''' </summary>
+    Private Sub draw_InfoHeader(ByRef nTop As Integer, ByVal nOffYItem As Integer, ByVal strTitle As String)
+
+        PRaddText(m_dPrRight, nTop, "Page " & getPrintPage(), 9, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(0, nTop, m_AppName & "  荷重条件：" & m_strShortLoad, 7, 3)
+        PRaddText(m_dPrRight, nTop, Now.ToString("yyyy/MM/dd"), 9, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(0, nTop, "File Name[" & getNCBaseFileName() & "]", 7, 3)
+
+        setGLineType(g_ginPrint, 100, 0.3F, getIntFromColor(Color.LightGray))
+        PRaddLine(0, nTop, m_dPrRight, nTop, 0, 0.3F, 100, 102)
+        PRaddLine(0, m_dPrBottom, m_dPrRight, m_dPrBottom, 0, 0.3F, 100, 102)
+        setGLineType(g_ginPrint, 100, 0.3F, getIntFromColor(Color.Black))
+
+        nTop = nTop + nOffYItem
+        PRaddText(0, nTop, strTitle, 7, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(10, nTop, "グループ", 7, 3)
+        PRaddText(50, nTop, m_pillar.strColumnGroup, 7, 3)
+        PRaddText(80, nTop, "柱符号", 7, 3)
+        PRaddText(95, nTop, m_pillar.strPillarName, 7, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(10, nTop, "通りﾗﾍﾞﾙ", 7, 3)
+        PRaddText(50, nTop, "X" & m_pillar.strXMark & "(" & getKeyPlanLabel("X", m_pillar.strXMark) & ")," & _
+                  "Y" & m_pillar.strYMark & "(" & getKeyPlanLabel("Y", m_pillar.strYMark) & ")", 7, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(10, nTop, "鋼管記号", 7, 3)
+        PRaddText(50, nTop, m_pillar.strPillarModel, 7, 3)
+        PRaddText(80, nTop, "材質", 7, 3)
+        PRaddText(95, nTop, m_pillar.strPillarMaterial, 7, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(10, nTop, "NCﾍﾞｰｽ型式", 7, 3)
+        PRaddText(50, nTop, m_pillar.strNCBaseModel, 7, 3)
+        PRaddText(80, nTop, "領域", 7, 3)
+        PRaddText(95, nTop, m_strColumnCorT(m_pillar.nColumnCorT), 7, 3)
+
+    End Sub
+
+    ''' <summary>
+    ''' Header of the column-base sheets (capacity page, floor slab and shear-up pages): the common
+    ''' header and the base data D, d1, d2, Ty, Tu and Fc. nTop comes back as 36 with a pitch of 4.
+    ''' </summary>
+    Private Sub draw_NCBaseInfoHeader(ByRef nTop As Integer, ByRef nOffYItem As Integer)
+
+        draw_InfoHeader(nTop, nOffYItem, "【柱脚部情報】")
+
+        nTop = nTop + nOffYItem
+        PRaddText(10, nTop, "ﾍﾞｰｽ寸法", 7, 3)
+        PRaddText(25, nTop, "D", 7, 3)
+        PRaddText(65, nTop, m_pNCModel.strDValue, 9, 3)
+        PRaddText(65, nTop, "mm", 7, 3)
+        PRaddText(80, nTop, "d1", 7, 3)
+        PRaddText(110, nTop, m_pNCModel.strd1Value, 9, 3)
+        PRaddText(110, nTop, "mm", 7, 3)
+        PRaddText(120, nTop, "d2", 7, 3)
+        PRaddText(150, nTop, m_pNCModel.strd2Value, 9, 3)
+        PRaddText(150, nTop, "mm", 7, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(10, nTop, "ｱﾝｶｰﾎﾞﾙﾄ", 7, 3)
+        PRaddText(25, nTop, "Ty", 7, 3)
+        PRaddText(65, nTop, m_pNCModel.strTyValue, 9, 3)
+        PRaddText(65, nTop, "kN", 7, 3)
+        PRaddText(80, nTop, "Tu", 7, 3)
+        PRaddText(110, nTop, m_pNCModel.strTuValue, 9, 3)
+        PRaddText(110, nTop, "kN", 7, 3)
+        PRaddText(120, nTop, "Fc", 7, 3)
+        PRaddText(150, nTop, m_Env.dFcValue.ToString, 9, 3)
+        PRaddText(150, nTop, "N/㎟", 7, 3)
+
+    End Sub
+
+    ''' <summary>
+    ''' Header of the pillar sheets: the common header and the RC pedestal data as in section 1 of
+    ''' the anchorage sheet. nTop comes back as 44 with a pitch of 4.
+    ''' </summary>
+    Private Sub draw_PillarInfoHeader(ByRef nTop As Integer, ByRef nOffYItem As Integer)
+
+        draw_InfoHeader(nTop, nOffYItem, "【柱型部情報】")
+
+        nTop = nTop + nOffYItem
+        PRaddText(10, nTop, "RC柱型径", 7, 3)
+        PRaddText(25, nTop, "DC", 7, 3)
+        PRaddText(65, nTop, m_pillar.dPillarSize.ToString, 9, 3)
+        PRaddText(65, nTop, "mm", 7, 3)
+        PRaddText(80, nTop, "ｺﾝｸﾘｰﾄFc", 7, 3)
+        PRaddText(110, nTop, m_Env.dFcValue.ToString, 9, 3)
+        PRaddText(110, nTop, "N/㎟", 7, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(10, nTop, "立上り筋", 7, 3)
+        PRaddText(25, nTop, "合計本数-径", 7, 3)
+        PRaddText(50, nTop, CStr((m_pillar.nReinforcementNumberX + m_pillar.nReinforcementNumberY) * 2 - 4) _
+                  & "-" & "D" & m_pillar.strReinforcementRadius, 7, 3)
+        PRaddText(80, nTop, "材質", 7, 3)
+        PRaddText(95, nTop, m_pillar.strReinforcementMaterial, 7, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(25, nTop, "一辺当り本数", 7, 3)
+        PRaddText(65, nTop, m_pillar.nReinforcementNumberX.ToString, 9, 3)
+        PRaddText(65, nTop, "本", 7, 3)
+        PRaddText(80, nTop, "ﾌｯｸ本数", 7, 3)
+        PRaddText(110, nTop, CStr(IIf(m_pillar.nHookNum = 0, 0, m_pillar.nHookNum - 1) * 4), 9, 3)
+        PRaddText(110, nTop, "本", 7, 3)
+
+        nTop = nTop + nOffYItem
+        PRaddText(10, nTop, "ﾌｰﾌﾟ筋", 7, 3)
+        PRaddText(25, nTop, "D" & m_pillar.strHoopRadius & "-" & CStr(m_pillar.nHoopNumberX) & "本 @" & m_pillar.strHoopPitch, 7, 3)
+        PRaddText(80, nTop, "材質", 7, 3)
+        PRaddText(95, nTop, m_pillar.strHoopMaterial, 7, 3)
+
+    End Sub
+
+    ''' <summary>
+    ''' Draws the pillar capacity page of mode 2 (青): a 16-row table of the pillar list for seven
+    ''' load cases in X and Y, and the two pillar stress graphs.
+    ''' </summary>
+    Private Sub draw_PillarInfo()
+
+        Dim i As Integer, n As Integer, nTop As Integer
+        Dim dOffYItem As Double = 4.0
+        Dim nOffsetX As Integer
+        Dim nOffsetY As Integer
+        Dim strResult(20, 30) As String
+        ' Column widths 1 to 13; the verticals fall at their running sums, 0 to 168.
+        Dim nWidth() As Integer = {0, 5, 15, 16, 16, 16, 16, 16, 16, 16, 9, 9, 9, 9}
+
+        clearAllImages(g_ginPrint, picPrint)
+        drawPaperFrame()
+        setGLineType(g_ginPrint, 100, 0.3F, getIntFromColor(Color.Black))
+
+        n = dOffYItem
+        draw_PillarInfoHeader(nTop, n)
+        dOffYItem = n
+
+        nTop = nTop + dOffYItem
+        nTop = nTop + dOffYItem
+        PRaddText(0, nTop, "【柱型部-耐力情報】", 7, 3)
+
+        ' Rows 0, 2, 9 and 16 span the table, row 1 only the grouped headings, the others leave the
+        ' X or Y cell open.
+        For i = 0 To 16
+            Select Case i
+                Case 0, 2, 9, 16 : nOffsetX = 0
+                Case 1 : nOffsetX = 20
+                Case Else : nOffsetX = 5
+            End Select
+            PRaddLine(nOffsetX, nTop + dOffYItem * i, 168, nTop + dOffYItem * i, 0, 0.3F, 100, 102)
+        Next
+
+        ' The second column of each heading group starts at row 1, column 2 at row 2.
+        nOffsetX = 0
+        For i = 1 To 14
+            Select Case i
+                Case 2 : nOffsetY = 2
+                Case 5, 7, 9, 11, 13 : nOffsetY = 1
+                Case Else : nOffsetY = 0
+            End Select
+            PRaddLine(nOffsetX, nTop + dOffYItem * nOffsetY, nOffsetX, nTop + dOffYItem * 16, 0, 0.3F, 100, 102)
+            If i < 14 Then nOffsetX = nOffsetX + nWidth(i)
+        Next
+
+        nTop = nTop + dOffYItem
+
+        strResult(1, 6) = " X"
+        strResult(1, 13) = " Y"
+        For n = 0 To 1
+            nOffsetY = IIf(n = 0, 0, 7)
+            strResult(2, nOffsetY + 3) = " 長期L"
+            strResult(2, nOffsetY + 4) = " " & m_strLoadL
+            strResult(2, nOffsetY + 5) = " " & m_strLoadR
+            strResult(2, nOffsetY + 6) = " " & m_strShortL
+            strResult(2, nOffsetY + 7) = " " & m_strShortR
+            strResult(2, nOffsetY + 8) = " 終局 L"
+            strResult(2, nOffsetY + 9) = " 終局 R"
+        Next
+
+        strResult(3, 1) = " 軸力(kN)"
+        strResult(4, 1) = " 曲げﾓｰﾒﾝﾄ(kNm)"
+        strResult(6, 1) = " せん断力(kN)"
+        strResult(8, 1) = " 突出ﾓｰﾒﾝﾄ(kNm)"
+        strResult(10, 1) = " 応力/耐力"
+        strResult(12, 1) = "   判定"
+        strResult(3, 2) = "   応力"
+        strResult(4, 2) = "   応力"
+        strResult(5, 2) = "   耐力"
+        strResult(6, 2) = "   応力"
+        strResult(7, 2) = "   耐力"
+        strResult(8, 2) = " 追加応力"
+        strResult(9, 2) = " 合計応力"
+        strResult(10, 2) = "  M"
+        strResult(11, 2) = "  Q"
+        strResult(12, 2) = "  M"
+        strResult(13, 2) = "  Q"
+
+        ' List entry (item, case) lands in column item + 3, row case + 3, as on the main screen.
+        For n = 0 To 13
+            For i = 0 To 10
+                strResult(i + 3, n + 3) = m_sArrOneColumnPillarGraphList(i, n)
+            Next
+        Next
+
+        For nOffsetY = 1 To 16
+            nOffsetX = 0
+            For i = 1 To 13
+                Dim strWork As String = strResult(i, nOffsetY)
+                Dim nSize As Integer = 7
+                Dim nExCenter As Integer = 0
+                If nOffsetY >= 3 And i > 2 Then
+                    ' Forces and ratios right-aligned in their cell, judgements as stored.
+                    If i < 12 Then
+                        nSize = 9
+                        nExCenter = nWidth(i) - 1
+                        strWork = Val(strWork).ToString("0.00").PadLeft(IIf(i < 10, 8, 5))
+                    End If
+                    If m_nShortType > 0 AndAlso _
+                        (nOffsetY = 8 Or nOffsetY = 9 Or nOffsetY = 15 Or nOffsetY = 16) Then
+                        strWork = "-"
+                    End If
+                End If
+                PRaddText(nOffsetX + nExCenter, nTop + dOffYItem * (nOffsetY - 1), strWork, nSize, 3)
+                nOffsetX = nOffsetX + nWidth(i)
+            Next
+        Next
+
+        nTop = nTop + dOffYItem * 17
+        PRaddText(0, nTop, "【柱型-応力グラフ】", 7, 3)
+        nTop = nTop + dOffYItem
+        PRaddText(0, nTop, "X方向", 7, 3)
+        PRaddText(90, nTop, "Y方向", 7, 3)
+
+        ' As on the main screen, the graphs are drawn only when every case was calculated; a
+        ' failed case is marked 不可.
+        Dim bCalced As Boolean = True
+        For n = 0 To 13
+            If m_sArrOneColumnPillarGraphList(9, n) = "不可" Then bCalced = False
+        Next
+        If bCalced Then
+            setGLineType(g_ginPrint, 100, 0.3F, getIntFromColor(Color.Black))
+            g_prOffX = 25
+            g_prOffY = 80
+            drawPillarStressGraph(g_ginPrint, picPrint, 0)
+
+            g_prOffX = 115
+            g_prOffY = 80
+            drawPillarStressGraph(g_ginPrint, picPrint, 1)
+        End If
+
+        moveHome()
+
+    End Sub
+
+    ''' <summary>
     ''' nItem 1 prints the column-base key plan, 2 the pillar key plan; any other value leaves the
     ''' heading blank and draws no legend.
     ''' </summary>

@@ -10,12 +10,6 @@ Imports AlroLin.My.Resources
 Partial Public Class frmPrint
     Inherits System.Windows.Forms.Form
 
-    Friend WithEvents rdoCalreLinKeyPlan As System.Windows.Forms.RadioButton
-    Friend WithEvents rdoCalreLinGraph As System.Windows.Forms.RadioButton
-    Friend WithEvents grpCalreLinKeyPlan As System.Windows.Forms.GroupBox
-    Friend WithEvents rdoCalreLinCurrent As System.Windows.Forms.RadioButton
-    Friend WithEvents rdoCalreLinList As System.Windows.Forms.RadioButton
-
     '共通変数
 
     '印刷用定数
@@ -52,7 +46,7 @@ Partial Public Class frmPrint
 
         Select Case nType
             Case 1
-                draw_CalreLinInfoHeader(nTop, dData)
+                draw_NCBaseInfoHeader(nTop, dData)
             Case 2
                 draw_PillarInfoHeader(nTop, dData)
         End Select
@@ -220,7 +214,7 @@ Partial Public Class frmPrint
 
         '****************************************************************************************
         'NCベースFileNameを表示する
-        sData = "File Name[" & getCalreLinFileName() & "]"
+        sData = "File Name[" & getNCBaseFileName() & "]"
         PRaddText(0, nTop, sData, , 3)
 
         '****************************************************************************************
@@ -412,15 +406,15 @@ Partial Public Class frmPrint
 
     Private Sub showPrintOption(ByVal bKeyPlan As Boolean, ByVal bPrintRange As Boolean, Optional ByVal bListPrint As Boolean = True)
 
-        rdoCalreLinList.Enabled = bListPrint
+        rdoNCBaseList.Enabled = bListPrint
         btnListSelect.Enabled = bListPrint
 
-        grpCalreLinKeyPlan.Visible = bKeyPlan
+        grpNCBaseKeyPlan.Visible = bKeyPlan
         grpPrintLoc.Visible = bPrintRange
         grpPrintRange.Visible = bPrintRange
 
         ' Without range controls, printing falls back to the current page.
-        If bPrintRange = False Then rdoCalreLinCurrent.Checked = True
+        If bPrintRange = False Then rdoNCBaseCurrent.Checked = True
 
     End Sub
 
@@ -432,7 +426,7 @@ Partial Public Class frmPrint
 
             Case 1
 
-                grpCalreLinKeyPlan.Visible = False
+                grpNCBaseKeyPlan.Visible = False
                 Dim bPrintRange As Boolean
                 If g_nListRow > PR_LISTMAX Then
                     bPrintRange = True
@@ -464,15 +458,15 @@ Partial Public Class frmPrint
             Case 1
                 draw_ColumnList()
             Case 2
-                draw_CalreLinInfo()
+                draw_NCBaseInfo()
             Case 3
                 ' Calc modes 0 and 1 both draw the anchor sheet. Any other mode, like an unmatched
                 ' display kind, leaves the cleared page blank.
                 Select Case m_pillar.nCalcMode
                     Case 0
-                        draw_CalreLinAnchor()
+                        draw_NCBaseAnchor()
                     Case 1
-                        draw_CalreLinAnchor()
+                        draw_NCBaseAnchor()
                     Case 2
                         draw_PillarInfo()
                 End Select
@@ -501,8 +495,8 @@ Partial Public Class frmPrint
             grpSelectObject.Visible = True
             btnFloorSlab.Visible = False
             rdoCoulmnList.Visible = True
-            rdoCalreLinGraph.Visible = True
-            rdoCalreLinKeyPlan.Visible = True
+            rdoNCBaseGraph.Visible = True
+            rdoNCBaseKeyPlan.Visible = True
             rdoPillarKeyPlan.Visible = True
 
             g_nListRow = getColumnListRow()
@@ -609,8 +603,8 @@ Partial Public Class frmPrint
         End If
     End Sub
 
-    Private Sub rdoCalreLinGraph_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoCalreLinGraph.CheckedChanged
-        If rdoCalreLinGraph.Checked = True AndAlso g_bShown = True Then
+    Private Sub rdoNCBaseGraph_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoNCBaseGraph.CheckedChanged
+        If rdoNCBaseGraph.Checked = True AndAlso g_bShown = True Then
             g_nDispKind = 2
             setCurrentPage(1)
             drawCurrentPage()
@@ -628,8 +622,8 @@ Partial Public Class frmPrint
     Private Sub rdoAnchorCalc_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
     End Sub
 
-    Private Sub rdoCalreLinKeyPlan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoCalreLinKeyPlan.CheckedChanged
-        If rdoCalreLinKeyPlan.Checked = True AndAlso g_bShown = True Then
+    Private Sub rdoNCBaseKeyPlan_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rdoNCBaseKeyPlan.CheckedChanged
+        If rdoNCBaseKeyPlan.Checked = True AndAlso g_bShown = True Then
             ' Key plans are not paged, so the page position is left as it is.
             g_nDispKind = 5
             drawCurrentPage()
@@ -782,21 +776,21 @@ Partial Public Class frmPrint
         nSlabRow(3) = 11
 
         For i As Integer = 0 To 3
-            ' And binds tighter than Or, so this reads dFC <> 0 And ((nType = 1 And CalreLin
+            ' And binds tighter than Or, so this reads dFC <> 0 And ((nType = 1 And NCBase
             ' result) Or (nType = 2 And Pillar result)).
-            If m_clmFloorSlabInfo(i).dFC <> 0 AndAlso (nType = 1 And m_clmFloorSlabInfo(i).nCalreLinResult <> 0 Or nType = 2 And m_clmFloorSlabInfo(i).nPillarResult <> 0) Then
+            If m_clmFloorSlabInfo(i).dFC <> 0 AndAlso (nType = 1 And m_clmFloorSlabInfo(i).nNCBaseResult <> 0 Or nType = 2 And m_clmFloorSlabInfo(i).nPillarResult <> 0) Then
 
                 bFloorSlab = True
                 Select Case nType
                     Case 1
                         '短期せん断
-                        dStrength1 = m_sArrOneColumnCalreLinGraphList(nQaPos, nSlabRow(i))
-                        dStrength2 = m_sArrOneColumnCalreLinGraphList(nQaPos + 1, nSlabRow(i))
+                        dStrength1 = m_sArrOneColumnNCBaseGraphList(nQaPos, nSlabRow(i))
+                        dStrength2 = m_sArrOneColumnNCBaseGraphList(nQaPos + 1, nSlabRow(i))
                         m_clmFloorSlabInfo(i).dShortShearStrength = dStrength1
                         m_clmFloorSlabInfo(i).dShortShearCapacity = dStrength2
                         '終局せん断
-                        dStrength1 = m_sArrOneColumnCalreLinGraphList(nQaPos, nSlabRow(i) + 2)
-                        dStrength2 = m_sArrOneColumnCalreLinGraphList(nQaPos + 1, nSlabRow(i) + 2)
+                        dStrength1 = m_sArrOneColumnNCBaseGraphList(nQaPos, nSlabRow(i) + 2)
+                        dStrength2 = m_sArrOneColumnNCBaseGraphList(nQaPos + 1, nSlabRow(i) + 2)
                         m_clmFloorSlabInfo(i).dUltimateShearStrength = dStrength1
                         m_clmFloorSlabInfo(i).dUltimateShearCapacity = dStrength2
                     Case 2
