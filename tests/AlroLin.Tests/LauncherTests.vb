@@ -30,10 +30,12 @@ Public Class LauncherTests
 
     <Fact>
     Public Sub VersionBoxShowsTheBuildsProductValues()
-        Dim info = FileVersionInfo.GetVersionInfo(GetType(laucher.frmVersion).Assembly.Location)
-        Assert.Equal("AlroLin", info.ProductName)
-        Assert.Equal("3.6.0", info.ProductVersion)
-        Assert.Equal("AlroLin", info.CompanyName)
+        Using frm As New laucher.frmVersion
+            frm.Show()
+            Assert.Equal("AlroLin のバージョン情報", frm.Text)
+            Assert.Equal("AlroLinVersion 3.6.0", frm.lblVersion.Text)
+            Assert.Equal("AlroLin", frm.lblCompany.Text)
+        End Using
     End Sub
 
     <Fact>
