@@ -237,7 +237,11 @@ Partial Public Class frmPrint
 
         g_nCurrentColumnPage = -1 '現在の印刷対象ページを初期化する
         g_nColumnListPage = 1
+        ' Mono's preview leaves its preview controller on the document, so 印刷 afterwards would
+        ' print nothing; the controller in use before is put back.
+        Dim ctlPrint As PrintController = g_PrintDocument.PrintController
         PrintPreviewDialog1.ShowDialog()
+        g_PrintDocument.PrintController = ctlPrint
 
         'Redraw the drawing after Print Preview Dialog closed
         moveHome()

@@ -102,6 +102,10 @@ Public Class PrintTests
         Dim f As frmPrint = ShowSheet(-1)
         f.rdoNCBaseGraph.Checked = True
         f.rdoNCBaseAll.Checked = True
+        ' 印刷プレビュー first: the print afterwards still reaches the printer
+        OnShown(Of PrintPreviewDialog)(Sub(d) d.Close())
+        f.btnPreview.PerformClick()
+        Assert.IsType(Of StandardPrintController)(CType(TestApp.Field(f, "g_PrintDocument"), PrintDocument).PrintController)
         Dim pages() As String = PrintPages(f)
         f.Close()
         Assert.Equal(3, pages.Length)
