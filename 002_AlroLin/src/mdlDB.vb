@@ -203,7 +203,7 @@ Module mdlDB
     '戻り値/ 文字列
     '
     Public Function objToStr(ByVal objVal As Object) As String
-        If objVal = Nothing Then
+        If IsDBNull(objVal) OrElse objVal = Nothing Then
             objToStr = ""
         Else
             Try
