@@ -426,12 +426,14 @@ Partial Public Class frmMain
         Exit Sub
     End Sub
     Private Sub dgvColumnList_SelectionChanged(sender As Object, e As EventArgs) Handles dgvColumnList.SelectionChanged
-        If g_bIgnoreThisEvent Then
+        ' Mono raises this also part way through a click, before a whole row is selected.
+        If g_bIgnoreThisEvent Or dgvColumnList.SelectedCells.Count < dgvColumnList.ColumnCount Then
             Exit Sub
         End If
-        ' With several rows selected, the last one in SelectedRows becomes the current row.
-        For Each dr As DataGridViewRow In Me.dgvColumnList.SelectedRows
-            m_nSelectedRow = dr.Index
+        ' With several rows selected, the last one in SelectedCells becomes the current row (Mono
+        ' leaves the new row out of SelectedRows).
+        For Each dc As DataGridViewCell In Me.dgvColumnList.SelectedCells
+            m_nSelectedRow = dc.RowIndex
         Next
 
         Call selectColumnListOneLine()

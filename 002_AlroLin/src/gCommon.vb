@@ -934,11 +934,12 @@ Module gCommon
 #Region "DataGridView"
 
     Public Function getnSelectedRow(ByVal objDGV As DataGridView) As Integer
-        Dim row As DataGridViewRow
-        ' Returns the index of the last row enumerated. With no selected row it returns 0, which
-        ' looks the same as row 0 being selected.
-        For Each row In objDGV.SelectedRows
-            getnSelectedRow = row.Index
+        Dim cell As DataGridViewCell
+        ' Returns the row of the last cell enumerated (cells, since Mono leaves the new row out of
+        ' SelectedRows). With no selected row it returns 0, which looks the same as row 0 being
+        ' selected.
+        For Each cell In objDGV.SelectedCells
+            getnSelectedRow = cell.RowIndex
         Next
     End Function
 #End Region
