@@ -409,7 +409,10 @@ Partial Public Class frmMain
         execSQL("DELETE FROM [Tm_StrengthCaluculationSI] WHERE [ManagementID] = " & nDelete.ToString)
         execSQL("DELETE FROM [Tm_StrengthCaluculationSI2] WHERE [ManagementID] = " & nDelete.ToString)
 
+        ' Ignored so that SelectionChanged does not select the row again while it is removed.
+        g_bIgnoreThisEvent = True
         dgvColumnList.Rows.RemoveAt(nDGVRowNO)
+        g_bIgnoreThisEvent = False
         ' When the last row was deleted, the selection moves up one. With 5 rows and index 4
         ' deleted, row 3 is selected.
         If nRowCount - 1 = nDGVRowNO Then
