@@ -36,7 +36,9 @@ Partial Public Class frmMain
     Private Sub setComboColumnLoc(ByRef cmbObj As ComboBox, ByVal nActiveCalcMode As Integer)
 
         ' The list is rebuilt on every call. Modes 0 and 1 offer four positions, mode 2 offers
-        ' two, and any other mode leaves the list empty.
+        ' two, and any other mode leaves the list empty. The combo also edits XNo/YNo, bound to
+        ' their marks, so it is unbound first.
+        cmbObj.DataSource = Nothing
         cmbObj.Items.Clear()
 
         Select Case nActiveCalcMode
