@@ -59,7 +59,7 @@ Partial Public Class frmMain
             execSQL("DELETE * FROM [Tm_StrengthCaluculationSI];")
             execSQL("DELETE * FROM [Tm_StrengthCaluculationSI2];")
             cnt = 1
-            For i As Long = 0 To nStressData
+            For i As Long = 0 To nStressData - 1
                 m_pillar.strRemarks = ""
                 Dim optionSettingX As New pTypeImportOption
                 With optionSettingX
