@@ -60,6 +60,9 @@ Friend Module TestApp
                 AlroLin.gDefine.dblZoomRatio = 1
             End With
         End If
+        ' State that a fresh start has and a new document keeps from the test before.
+        AlroLin.gDefine.m_dirty = False
+        m_frm.GetType().GetField("g_nRowNow", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(m_frm, 0)
         Invoke(m_frm, "initNCBaseDocument", False)
         Invoke(m_frm, "setDispHoopPitch", Invoke(m_frm, "chkHoopHandbook"))
         Invoke(m_frm, "setDispSetCorT", Field(m_frm, "m_bSepCorT"))
