@@ -4,41 +4,10 @@ Imports AlroLin
 Public Class ColumnListTests
     Implements IDisposable
 
-    Private ReadOnly m_msgs As New List(Of String)
-    Private ReadOnly m_steps As New Queue(Of Object)
-    Private ReadOnly m_tm As New Timer With {.Interval = 100}
-    Private m_last As Form
-
-    ''' <summary>
-    ''' Answers the next modal windows in order: a file dialog gets the path typed in, a message box
-    ''' the result (its text is kept in m_msgs), another dialog the action. Later windows are cancelled.
-    ''' </summary>
-    Private Sub Answer(ParamArray steps() As Object)
-        m_msgs.Clear()
-        m_steps.Clear()
-        Array.ForEach(steps, AddressOf m_steps.Enqueue)
-        If m_tm.Enabled Then Exit Sub
-        AddHandler m_tm.Tick, Sub()
-                                  Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                  If f Is m_last Then Exit Sub ' still closing
-                                  m_last = f
-                                  If f Is Nothing Then Exit Sub
-                                  Dim st As Object = If(m_steps.Count > 0, m_steps.Dequeue(), DialogResult.Cancel)
-                                  If f.GetType().Name = "MessageBoxForm" Then m_msgs.Add(TestApp.Field(f, "msgbox_text"))
-                                  If TypeOf st Is String Then
-                                      f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = st
-                                      DirectCast(f.AcceptButton, Button).PerformClick()
-                                  ElseIf TypeOf st Is DialogResult Then
-                                      f.DialogResult = st
-                                  Else
-                                      DirectCast(st, Action(Of Form))(f)
-                                  End If
-                              End Sub
-        m_tm.Start()
-    End Sub
+    Private ReadOnly m_answers As New ModalAnswers
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        m_tm.Stop()
+        m_answers.Dispose()
     End Sub
 
     ''' <summary>
@@ -61,7 +30,7 @@ Public Class ColumnListTests
         lines.AddRange({"[Label_X]", "MarkLabel[0]=XA", "MarkLabel[1]=XB", "[Label_Y]", "MarkLabel[0]=YA", "MarkLabel[1]=YB"})
         Dim strFile As String = Path.Combine(Path.GetTempPath(), "columnlist.ncp")
         File.WriteAllLines(strFile, lines, Text.Encoding.GetEncoding("shift_jis"))
-        Answer(strFile)
+        m_answers.Answer(strFile)
         TestApp.Invoke(frm, "mnuFileOpen_Click", frm, EventArgs.Empty)
         ' The list follows only clicks that change its selection: row 1, then row 0, as after a fresh start.
         Click(frm, 1, 5)
@@ -118,7 +87,7 @@ Public Class ColumnListTests
         Dim g = frm.dgvColumnList
         frm.mnuEditColumnEdit.PerformClick()
         Click(frm, 3, 5)
-        Answer(New Action(Of Form)(Sub(f)
+        m_answers.Answer(New Action(Of Form)(Sub(f)
                    With DirectCast(f, frmSelectNCBase)
                        .cmbPillarSize.SelectedIndex = 1     ' 400
                        .cmbNumAnchor.SelectedIndex = 1      ' 8本タイプ
@@ -130,9 +99,9 @@ Public Class ColumnListTests
         Assert.Equal({"□-400x400x12", "PK-400-8-30", "赤1"}, {Stored("PillarModel", 4), Stored("NCBaseModel", 4), Stored("CalcMode", 4)})
         Assert.Equal(5, g.Rows.Count)
         ' Without its pedestal the new column keeps the list in edit mode.
-        Answer(DialogResult.OK)
+        m_answers.Answer(DialogResult.OK)
         frm.mnuEditColumnEdit.PerformClick()
-        Assert.Equal({"柱型部情報が設定されていません。"}, m_msgs)
+        Assert.Equal({"柱型部情報が設定されていません。"}, m_answers.Msgs)
         Assert.Null(g.DataSource)
     End Sub
 
@@ -159,11 +128,11 @@ Public Class ColumnListTests
         Dim g = frm.dgvColumnList
         frm.mnuEditColumnEdit.PerformClick()
         Click(frm, 1, 5)
-        Answer(DialogResult.No)
+        m_answers.Answer(DialogResult.No)
         frm.mnuEditColumnDelete.PerformClick()
-        Assert.Equal({"XNo.1, YNo.2柱を削除します。"}, m_msgs)
+        Assert.Equal({"XNo.1, YNo.2柱を削除します。"}, m_answers.Msgs)
         Assert.Equal({4, 3}, {g.Rows.Count, CInt(mdlDB.execSQLScalar("SELECT COUNT(*) FROM Tm_PillarList"))})
-        Answer(DialogResult.Yes)
+        m_answers.Answer(DialogResult.Yes)
         frm.mnuEditColumnDelete.PerformClick()
         For Each strTable In {"Tm_PillarList", "Tm_StrengthCaluculationSI", "Tm_StrengthCaluculationSI2"}
             Assert.Equal(0, Val(mdlDB.execSQLScalar("SELECT COUNT(*) FROM " & strTable & " WHERE ManagementID = 3")))
@@ -194,7 +163,7 @@ Public Class ColumnListTests
         Click(frm, 1, 5)
         Assert.Equal({"2", "XB", "2", "YB"}, Cells(g, 0).Skip(1).Take(4))
         Assert.Equal({"2", "2"}, {Stored("XMark", 1), Stored("YMark", 1)})
-        Answer(New Action(Of Form)(Sub(f)
+        m_answers.Answer(New Action(Of Form)(Sub(f)
                    Dim k = DirectCast(f, frmKeyLabelList)
                    k.dgvLabelX(1, 1).Value = "X-2"
                    k.btnOK.PerformClick()
@@ -222,9 +191,9 @@ Public Class ColumnListTests
         TestApp.Invoke(frm, "cmbColumnGroup_KeyDown", frm.cmbColumnGroup, New KeyEventArgs(Keys.Enter))
         Assert.Equal({"青.G", "青.G"}, {Cells(g, 0)(15), Stored("ColumnGroup", 1)})
         ' A base change releases the group once the user agrees.
-        Answer(DialogResult.Yes, New Action(Of Form)(Sub(f) DirectCast(f, frmSelectNCBase).btnOK.PerformClick()))
+        m_answers.Answer(DialogResult.Yes, New Action(Of Form)(Sub(f) DirectCast(f, frmSelectNCBase).btnOK.PerformClick()))
         Click(frm, 0, 7, True)
-        Assert.Equal({"グループ[青.G]は解除されます。"}, m_msgs)
+        Assert.Equal({"グループ[青.G]は解除されます。"}, m_answers.Msgs)
         Assert.Equal({"", ""}, {Cells(g, 0)(15), Stored("ColumnGroup", 1)})
     End Sub
 

@@ -4,46 +4,14 @@ Imports AlroLin
 Public Class FileJobTests
     Implements IDisposable
 
-    Private ReadOnly m_msgs As New List(Of String)
-    Private ReadOnly m_tm As New Timer With {.Interval = 100}
-    Private ReadOnly m_steps As New Queue(Of Object)
-    Private m_last As Form
-
-    ''' <summary>
-    ''' Answers the modal windows of the next call in order: a file dialog gets the path typed in, a
-    ''' message box the result (its text is kept in m_msgs), another dialog the action. Any window
-    ''' past the last step is cancelled, so nothing can hang.
-    ''' </summary>
-    Private Sub Answer(ParamArray steps() As Object)
-        m_msgs.Clear()
-        m_steps.Clear()
-        Array.ForEach(steps, AddressOf m_steps.Enqueue)
-        If m_tm.Enabled Then Exit Sub
-        AddHandler m_tm.Tick, Sub()
-                                  Dim f As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(x) x.Modal AndAlso x.Visible)
-                                  If f Is m_last Then Exit Sub ' still closing
-                                  m_last = f
-                                  If f Is Nothing Then Exit Sub
-                                  Dim st As Object = If(m_steps.Count > 0, m_steps.Dequeue(), DialogResult.Cancel)
-                                  If f.GetType().Name = "MessageBoxForm" Then m_msgs.Add(f.GetType().GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(f))
-                                  If TypeOf st Is String Then
-                                      f.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = st
-                                      DirectCast(f.AcceptButton, Button).PerformClick()
-                                  ElseIf TypeOf st Is DialogResult Then
-                                      f.DialogResult = st
-                                  Else
-                                      DirectCast(st, Action(Of Form))(f)
-                                  End If
-                              End Sub
-        m_tm.Start()
-    End Sub
+    Private ReadOnly m_answers As New ModalAnswers
 
     ''' <summary>Clicks OK in the import options dialog.</summary>
     Private Shared ReadOnly ImportOK As Action(Of Form) = Sub(f) DirectCast(f, frmImportOption).btnOK.PerformClick()
 
     ''' <summary>Stops answering, and leaves the document clean so that no later test is asked to save it.</summary>
     Public Sub Dispose() Implements IDisposable.Dispose
-        m_tm.Stop()
+        m_answers.Dispose()
         gDefine.m_dirty = False
     End Sub
 
@@ -87,12 +55,12 @@ Public Class FileJobTests
 
     ''' <summary>Imports a file through the menu, taking the import options as they come (or answering the step given).</summary>
     Private Sub Import(frm As frmMain, strFile As String, Optional st As Object = Nothing)
-        Answer(strFile, If(st, ImportOK))
+        m_answers.Answer(strFile, If(st, ImportOK))
         Menu(frm, "mnuFileImport_Click")
     End Sub
 
     Private Sub Open(frm As frmMain, strFile As String)
-        Answer(strFile)
+        m_answers.Answer(strFile)
         Menu(frm, "mnuFileOpen_Click")
     End Sub
 
@@ -102,7 +70,7 @@ Public Class FileJobTests
     Public Sub ImportReadsColumnsStressesAndLabels(strApp As String)
         Dim frm = TestApp.Show()
         Import(frm, ImportFile(strApp, 2))
-        Assert.Empty(m_msgs)
+        Assert.Empty(m_answers.Msgs)
         Assert.True(gDefine.m_bDataLoaded)
         Assert.Equal(2, frm.dgvColumnList.RowCount)
         Assert.Equal({"C2", "X2", "赤1.C2引"}, {Scalar("SELECT PillarName FROM q_PillarList WHERE XMark = 2"), Scalar("SELECT MarkLabelX FROM q_PillarList WHERE XMark = 2"),
@@ -119,11 +87,11 @@ Public Class FileJobTests
     Public Sub ImportRefusesUnknownProgramAndNonSIUnits()
         Dim frm = TestApp.Show()
         Import(frm, ImportFile("OTHER-1", 1), DialogResult.OK)
-        Assert.Equal({"選択されたファイルは一貫構造計算ソフトから出力されたファイルの形式ではありません。"}, m_msgs)
+        Assert.Equal({"選択されたファイルは一貫構造計算ソフトから出力されたファイルの形式ではありません。"}, m_answers.Msgs)
         Assert.False(gDefine.m_bDataLoaded)
 
         Import(frm, ImportFile("BUS-5", 1, strHead:="UNIT,2"))
-        Assert.Equal({"SI単位系でエクスポートして下さい。"}, m_msgs)
+        Assert.Equal({"SI単位系でエクスポートして下さい。"}, m_answers.Msgs)
         Assert.Equal(0.0, Val(Scalar("SELECT COUNT(*) FROM Tm_PillarList")))
         Assert.False(gDefine.m_bDataLoaded)
     End Sub
@@ -133,13 +101,13 @@ Public Class FileJobTests
         Dim frm = TestApp.Show()
         Dim strFile = ProjectFile("3.6")
         Open(frm, strFile)
-        Assert.Empty(m_msgs)
+        Assert.Empty(m_answers.Msgs)
         Assert.Equal("C1", frm.dgvColumnList.Item(5, 0).Value)
         Assert.Equal(strFile, gDefine.m_strFullPathName)
         Assert.True(gDefine.m_bDataLoaded)
 
         Open(frm, ProjectFile("3.7"))
-        Assert.Equal({"このバージョンでは読めません。新しいバージョンにアップデートして下さい。"}, m_msgs)
+        Assert.Equal({"このバージョンでは読めません。新しいバージョンにアップデートして下さい。"}, m_answers.Msgs)
         Assert.False(gDefine.m_bDataLoaded)
         Assert.Equal(0.0, Val(Scalar("SELECT COUNT(*) FROM Tm_PillarList")))
     End Sub
@@ -151,7 +119,7 @@ Public Class FileJobTests
         gDefine.m_dirty = True
         Dim strFile = Path.Combine(Path.GetTempPath(), "FileJobTests", "saved")
         File.Delete(strFile & ".ncp")
-        Answer(strFile)
+        m_answers.Answer(strFile)
         Menu(frm, "mnuFileSave_Click")
         Dim lines() As String = File.ReadAllLines(strFile & ".ncp", Text.Encoding.GetEncoding("shift_jis"))
         Assert.Contains("FileVersion = 3.6", lines)
@@ -160,9 +128,9 @@ Public Class FileJobTests
         Assert.Contains("-[saved.ncp]", frm.Text)
 
         gDefine.m_dirty = True
-        Answer(strFile & ".txt")
+        m_answers.Answer(strFile & ".txt")
         Menu(frm, "mnuFileSave_Click")
-        Assert.Equal({"拡張子[.txt]はNCBaseP柱脚検定プログラムのデータではありません。"}, m_msgs)
+        Assert.Equal({"拡張子[.txt]はNCBaseP柱脚検定プログラムのデータではありません。"}, m_answers.Msgs)
         Assert.False(File.Exists(strFile & ".txt"))
         Assert.True(gDefine.m_dirty)
     End Sub
@@ -172,9 +140,9 @@ Public Class FileJobTests
         Dim frm = TestApp.Show()
         Open(frm, ProjectFile("3.6"))
         gDefine.m_dirty = True
-        Answer(DialogResult.No)
+        m_answers.Answer(DialogResult.No)
         Menu(frm, "mnuFileNew_Click")
-        Assert.Equal({"[project.ncp]への変更内容を保存しますか？"}, m_msgs)
+        Assert.Equal({"[project.ncp]への変更内容を保存しますか？"}, m_answers.Msgs)
         Assert.Equal(0.0, Val(Scalar("SELECT COUNT(*) FROM Tm_PillarList")))
         Assert.Equal("", gDefine.m_strFullPathName)
         Assert.Equal(TestApp.Field(frm, "g_AppNameWithVersion"), frm.Text)
@@ -184,17 +152,17 @@ Public Class FileJobTests
     Public Sub OverwriteStressesOnlyKeepsNames()
         Dim frm = TestApp.Show()
         Import(frm, ImportFile("BUS-5", 2))
-        Answer(DialogResult.OK, ImportFile("BUS-5", 2, 500, "K"))
+        m_answers.Answer(DialogResult.OK, ImportFile("BUS-5", 2, 500, "K"))
         Menu(frm, "mnuFileImportStressOnly_Click")
-        Assert.Equal({"現在の検定条件に応力のみをインポートし上書きします。"}, m_msgs)
+        Assert.Equal({"現在の検定条件に応力のみをインポートし上書きします。"}, m_answers.Msgs)
         Assert.Equal({"2", "2"}, {Scalar("SELECT MAX(ManagementID) FROM Tm_StrengthCaluculationSI"), Scalar("SELECT MAX(ManagementID) FROM Tm_StrengthCaluculationSI2")})
         Assert.Equal("500", Scalar("SELECT X_AxialStressLong FROM Tm_StrengthCaluculationSI WHERE ManagementID = 2"))
         Assert.Equal("C2", Scalar("SELECT PillarName FROM Tm_PillarList WHERE XMark = 2"))
         Assert.True(gDefine.m_dirty)
 
-        Answer(DialogResult.OK, ImportFile("BUS-5", 3, 700))
+        m_answers.Answer(DialogResult.OK, ImportFile("BUS-5", 3, 700))
         Menu(frm, "mnuFileImportStressOnly_Click")
-        Assert.Equal("インポートする応力の数が正しくありません。", m_msgs.Last())
+        Assert.Equal("インポートする応力の数が正しくありません。", m_answers.Msgs.Last())
         Assert.Equal("500", Scalar("SELECT X_AxialStressLong FROM Tm_StrengthCaluculationSI WHERE ManagementID = 2"))
     End Sub
 
@@ -202,9 +170,9 @@ Public Class FileJobTests
     Public Sub OverwriteStressesNamesAndLabels()
         Dim frm = TestApp.Show()
         Import(frm, ImportFile("BUS-5", 2))
-        Answer(New Action(Of Form)(Sub(f) DirectCast(f, frmOverLoad).btnOK.PerformClick()), ImportFile("BUS-5", 2, 500, "K", "L"))
+        m_answers.Answer(New Action(Of Form)(Sub(f) DirectCast(f, frmOverLoad).btnOK.PerformClick()), ImportFile("BUS-5", 2, 500, "K", "L"))
         Menu(frm, "mnuFileImportStressPlus_Click")
-        Assert.Empty(m_msgs)
+        Assert.Empty(m_answers.Msgs)
         Assert.Equal({"K2", "L2", "赤1.K2引"}, {Scalar("SELECT PillarName FROM q_PillarList WHERE XMark = 2"), Scalar("SELECT MarkLabelX FROM q_PillarList WHERE XMark = 2"),
                                               Scalar("SELECT ColumnGroup FROM q_PillarList WHERE XMark = 2")})
         Assert.Equal("500", Scalar("SELECT X_AxialStressLong FROM Tm_StrengthCaluculationSI WHERE ManagementID = 2"))
@@ -227,18 +195,18 @@ Public Class FileJobTests
         AddHandler frm.FormClosing, keep
         Try
             gDefine.m_dirty = True
-            Answer(DialogResult.No)
+            m_answers.Answer(DialogResult.No)
             Menu(frm, "mnuFileExit_Click")
-            Assert.EndsWith("]への変更内容を保存しますか？", m_msgs.Single())
+            Assert.EndsWith("]への変更内容を保存しますか？", m_answers.Msgs.Single())
             Assert.False(TestApp.Field(cn, "IsOpen"))
             Assert.True(File.Exists(gSolutionCommon.m_strRomingDBPath.Replace("\", "/")))
 
             frm.initNCBaseDB()
             gDefine.m_dirty = False
             Shift(frm, "keydown")
-            Answer(DialogResult.OK)
+            m_answers.Answer(DialogResult.OK)
             Menu(frm, "tsbExit_Click")
-            Assert.Equal({"キャッシュ[" & gSolutionCommon.m_strRomingDir & "]を削除して終了します。"}, m_msgs)
+            Assert.Equal({"キャッシュ[" & gSolutionCommon.m_strRomingDir & "]を削除して終了します。"}, m_answers.Msgs)
             Assert.False(Directory.Exists(gSolutionCommon.m_strRomingDir.Replace("\", "/")))
         Finally
             Shift(frm, "keyup")

@@ -32,18 +32,6 @@ Public Class PrintTests
         Return frm
     End Function
 
-    ''' <summary>Runs act on the dialog of type T once the caller's modal loop shows it.</summary>
-    Private Shared Sub OnShown(Of T As Form)(ByVal act As Action(Of T))
-        Dim tm As New Timer With {.Interval = 50}
-        AddHandler tm.Tick, Sub()
-                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
-                                If f Is Nothing Then Exit Sub
-                                tm.Stop()
-                                act(f)
-                            End Sub
-        tm.Start()
-    End Sub
-
     Private Shared Function Run(ByVal strExe As String, ByVal strArgs As String) As String
         Using p As Process = Process.Start(New ProcessStartInfo(strExe, strArgs) With {.UseShellExecute = False, .RedirectStandardOutput = True})
             Dim s As String = p.StandardOutput.ReadToEnd()

@@ -87,4 +87,16 @@ Friend Module TestApp
         End If
         Return frm
     End Function
+
+    ''' <summary>Runs act on the dialog of type T once the caller's modal loop shows it.</summary>
+    Friend Sub OnShown(Of T As Form)(ByVal act As Action(Of T))
+        Dim tm As New Timer With {.Interval = 50}
+        AddHandler tm.Tick, Sub()
+                                Dim f As T = Application.OpenForms.OfType(Of T)().FirstOrDefault(Function(x) x.Visible)
+                                If f Is Nothing Then Exit Sub
+                                tm.Stop()
+                                act(f)
+                            End Sub
+        tm.Start()
+    End Sub
 End Module
