@@ -406,15 +406,15 @@ Partial Public Class frmMain
                     showDGVColumnListFromDBPillarList(-1)
                     'デフォルト
                     gDefine.m_nManagementID = gCommon.ValEx(dgvColumnList.Rows(0).Cells(0).Value)
+                    ' Column name grouping runs only after an import, before all columns are calculated, since it rebuilds their bars.
+                    If bMode = True Then 'インポートの時
+                        doCNameGroup(1)
+                    End If
                     '全計算
                     CalculateAllColumnListStress(True)
                     '処理完了時にメッセージをクリア
                     showStatusMessage("柱符号、モード、柱位置、グループ、備考はセルのダブルクリック(もしくはShift+クリック)で編集が出来ます。", "control")
                     gDefine.m_bDataLoaded = True
-                    ' Column name grouping runs only after an import.
-                    If bMode = True Then 'インポートの時
-                        doCNameGroup(1)
-                    End If
                     setDispSetCorT(m_bSepCorT)
                     enableColumnEdit(1)
                 Else

@@ -22,12 +22,17 @@ Public Class FileJobTests
         Return strPath
     End Function
 
-    ''' <summary>An import file (jobs.md §7.2) of strApp: columns strName1.. on X strLabel1.., Y1; long-term N = nN, seismic M = 40.</summary>
+    ''' <summary>
+    ''' An import file (jobs.md §7.2) of strApp: columns strName1.. on X strLabel1.., Y1; long-term N = nN, seismic M = 40;
+    ''' the columns after the first of strSection2 (CSIZE|MCST|BPNAME).
+    ''' </summary>
     Private Shared Function ImportFile(strApp As String, nColumns As Integer, Optional nN As Integer = 300, Optional strName As String = "C",
-                                       Optional strLabel As String = "X", Optional strHead As String = "UNIT,1") As String
+                                       Optional strLabel As String = "X", Optional strHead As String = "UNIT,1",
+                                       Optional strSection2 As String = "B,300,300,9,9|BCR295,295|PS-300-4-24") As String
         Dim lines As New List(Of String) From {"APP," & strApp, "TITLE,工事A", strHead, "MCON,24", "BPANX," & strLabel & "1," & strLabel & "2," & strLabel & "3", "BPANY,Y1"}
         For i As Integer = 1 To nColumns
-            lines.AddRange({"CAXIS," & i & ",1", "CNAME," & strName & i, "CSIZE,B,300,300,9,9", "MCST,BCR295,295", "BPNAME,PS-300-4-24",
+            Dim sec() As String = If(i = 1, "B,300,300,9,9|BCR295,295|PS-300-4-24", strSection2).Split("|"c)
+            lines.AddRange({"CAXIS," & i & ",1", "CNAME," & strName & i, "CSIZE," & sec(0), "MCST," & sec(1), "BPNAME," & sec(2),
                             "BPLL," & nN & ",10,5,10,5", "BPEXL,0,40,30,40,30", "BPEXR,0,-40,-30,-40,-30", "BPEYL,0,40,30,40,30", "BPEYR,0,-40,-30,-40,-30", ""})
         Next
         Return WriteFile("import.csv", lines)
@@ -81,6 +86,18 @@ Public Class FileJobTests
         Assert.Equal({"300", "50"}, {Scalar("SELECT X_AxialStressLong FROM Tm_StrengthCaluculationSI WHERE ManagementID = 2"),
                                      Scalar("SELECT X_MomentStressShort FROM Tm_StrengthCaluculationSI WHERE ManagementID = 2")})
         Assert.False(gDefine.m_dirty)
+    End Sub
+
+    ''' <summary>The list right after an import judges each column as a click on it does (grouping rebuilds the bars first).</summary>
+    <Fact>
+    Public Sub ImportJudgesEveryColumnAsAClickOnItDoes()
+        Dim frm = TestApp.Show()
+        Import(frm, ImportFile("BUS-5", 2, strSection2:="B,400,400,16,16|BCP325,325|PK-400-8-30"))
+        Dim results = Function() Enumerable.Range(0, 2).Select(Function(r) String.Join("/", Enumerable.Range(11, 4).Select(Function(c) frm.dgvColumnList(c, r).Value))).ToArray()
+        Dim strShown() As String = results()
+        TestApp.Invoke(frm, "changeDGVColumnListRow", 1, False)
+        TestApp.Invoke(frm, "changeDGVColumnListRow", 0, False)
+        Assert.Equal(strShown, results())
     End Sub
 
     <Fact>
