@@ -71,7 +71,7 @@ Public Class frmPrintSelectColumnList
         Dim i As Integer
         Dim objRow As DataGridViewRow
 
-        ' Cells 1 to 7 copy the matching source columns, and cell 8 takes source column 10.
+        ' Cells 1 to 7 copy the matching source columns, and cell 8 (備考) takes the remarks, source column 17.
         ' nListRow must not exceed the row count of frmMain.dgvColumnList or the length of
         ' g_bArrList.
         For i = 0 To nListRow - 1
@@ -87,7 +87,7 @@ Public Class frmPrintSelectColumnList
                 .Cells(5).Value = frmMain.dgvColumnList.Item(5, i).Value
                 .Cells(6).Value = frmMain.dgvColumnList.Item(6, i).Value
                 .Cells(7).Value = frmMain.dgvColumnList.Item(7, i).Value
-                .Cells(8).Value = frmMain.dgvColumnList.Item(10, i).Value
+                .Cells(8).Value = frmMain.dgvColumnList.Item(17, i).Value
             End With
             DataGridView1.Rows.Add(objRow)
         Next i

@@ -127,6 +127,25 @@ Public Class PrintTests
     End Sub
 
     <Fact>
+    Public Sub ListSelectionShowsEachColumnsRemarks()
+        Dim frm As frmMain = OpenDocument()
+        For i As Integer = 1 To 3
+            mdlDB.execSQL("UPDATE Tm_PillarList SET Remarks = 'R" & i & "' WHERE ManagementID = " & i)
+        Next
+        TestApp.Invoke(frm, "showDGVColumnListFromDBPillarList", -1)
+        Dim f As frmPrint = ShowSheet(-1)
+        f.rdoNCBaseGraph.Checked = True
+        Dim strRemarks() As String = Nothing
+        OnShown(Of frmPrintSelectColumnList)(Sub(d)
+                                                 strRemarks = Enumerable.Range(0, 3).Select(Function(r) CStr(d.DataGridView1(8, r).Value)).ToArray()
+                                                 d.btnClose.PerformClick()
+                                             End Sub)
+        f.btnListSelect.PerformClick()
+        f.Close()
+        Assert.Equal({"R1", "R2", "R3"}, strRemarks)
+    End Sub
+
+    <Fact>
     Public Sub KeyPlansPrintWithTheirOptions()
         OpenDocument()
         Dim f As frmPrint = ShowSheet(-1)
