@@ -122,6 +122,7 @@ Partial Public Class frmMain
             IO.File.Copy(m_strCurrentDBPath, m_strRomingDBPath, True)
             initConnectionString(m_sConnectionString)
             clearDataTable()
+            initKeyPlan()
             setDispHoopPitch(True)
         Catch ex As Exception
             MsgBox(ex.ToString)

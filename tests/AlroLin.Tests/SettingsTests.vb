@@ -164,6 +164,15 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub HandbookHoopPitchKeepsTheGridLineLabels()
+        Dim frm = TestApp.Main()
+        frm.mnuSetting.PerformClick()
+        frm.mnuHandBookHoopHandbook.PerformClick()
+        Assert.Equal({"400", "5"}, {mdlDB.execSQLScalar("SELECT COUNT(*) FROM Tm_KeyplanLabel") & "",
+                                    mdlDB.execSQLScalar("SELECT MarkLabel FROM Tm_KeyplanLabel WHERE Mark = 'Y' AND MarkNo = 5") & ""})
+    End Sub
+
+    <Fact>
     Public Sub HoopPitchMenuOnlyBeforeDataIsLoaded()
         Dim frm = TestApp.Main()
         Try
