@@ -185,9 +185,12 @@ Partial Public Class frmMain
             ' A new base resets the entry level to 1, so column and beam data must be chosen
             ' again.
             setCalcEntryLevel(1)
-            ' The recalculation runs only when stress input already exists.
+            ' The recalculation runs only when stress input already exists. Without it the grids still
+            ' take the column's mode, before a first stress is typed into them.
             If checkExsistStress() Then
                 CalculateOneColumn(gDefine.m_nManagementID, True)
+            Else
+                initDGVGraphList(gDefine.m_pillar.nCalcMode, False)
             End If
             '       GammaXYがコピーしない問題
             setShowGamma(gDefine.m_Env.dGammaCoefficientX, gDefine.m_Env.dGammaCoefficientY)
@@ -433,10 +436,10 @@ Partial Public Class frmMain
     End Sub
 
 
-    Private Sub dgvNCBaseGraphList_CellValidated( _
+    Private Sub dgvNCBaseGraphList_CellEndEdit( _
             sender As Object, _
             e As System.Windows.Forms.DataGridViewCellEventArgs _
-            ) Handles dgvNCBaseGraphList.CellValidated
+            ) Handles dgvNCBaseGraphList.CellEndEdit
 
         Dim nRow As Integer
         Dim nClm As Integer
@@ -457,8 +460,7 @@ Partial Public Class frmMain
         'NC基礎応力グラフグループボックススタイル取得
         If Not dgvNCBaseGraphList(nClm, nRow).ReadOnly Then
 
-            ' The edited value: Mono raises CellValidated before it stores the edit in Value.
-            Dim strValue As String = dgvNCBaseGraphList(nClm, nRow).EditedFormattedValue
+            Dim strValue As String = dgvNCBaseGraphList(nClm, nRow).Value
 
             If strValue <> "" Then
                 'グリッド入力値を数値に変換後、文字列調整
@@ -725,13 +727,12 @@ Partial Public Class frmMain
         g_nPillarClm = nSelectedClm
     End Sub
 
-    Private Sub dgvPillarGraphList_CellValidated(sender As Object, e As DataGridViewCellEventArgs) Handles dgvPillarGraphList.CellValidated
+    Private Sub dgvPillarGraphList_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles dgvPillarGraphList.CellEndEdit
         Dim nRow As Integer
         Dim nClm As Integer
         Call getSelectedCell(dgvPillarGraphList, nClm, nRow)
         If Not dgvPillarGraphList(nClm, nRow).ReadOnly Then
-            ' The edited value: Mono raises CellValidated before it stores the edit in Value.
-            Dim strValue As String = dgvPillarGraphList(nClm, nRow).EditedFormattedValue
+            Dim strValue As String = dgvPillarGraphList(nClm, nRow).Value
             If strValue <> "" Then
                 dgvPillarGraphList(nClm, nRow).Value = Val(strValue).ToString("0.00")
                 ' The value is normalised to two decimals before the comparison, so an unchanged

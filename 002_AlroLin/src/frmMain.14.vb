@@ -251,7 +251,8 @@ Partial Public Class frmMain
             Call showDGVColumnListFromDBPillarList(-1)
             m_bColumnListConectDataSource = True
             Call enableColumnEdit(1)
-            Call changeDGVColumnListRow(nSelectedRow)
+            ' The rebound list has no new row: with the new row current, the last column is taken.
+            Call changeDGVColumnListRow(Math.Min(nSelectedRow, dgvColumnList.RowCount - 1))
         End If
 
     End Sub
@@ -384,7 +385,8 @@ Partial Public Class frmMain
 
     Private Sub mnuEditColumnDelete_Click(sender As Object, e As EventArgs) Handles mnuEditColumnDelete.Click
         Dim nDGVRowNO As Integer
-        Dim nRowCount As Integer = dgvColumnList.RowCount
+        ' The new row of edit mode is not counted.
+        Dim nRowCount As Integer = dgvColumnList.RowCount - 1
 
         If nRowCount < 1 Then
             Exit Sub
@@ -433,10 +435,12 @@ Partial Public Class frmMain
         If g_bIgnoreThisEvent Or dgvColumnList.SelectedCells.Count < dgvColumnList.ColumnCount Then
             Exit Sub
         End If
-        ' With several rows selected, the last one in SelectedCells becomes the current row (Mono
+        ' With several rows selected (Mono selects the clicked row before it clears the others), the
+        ' row of the current cell becomes the current row, else the last one in SelectedCells (Mono
         ' leaves the new row out of SelectedRows).
         For Each dc As DataGridViewCell In Me.dgvColumnList.SelectedCells
             m_nSelectedRow = dc.RowIndex
+            If dc.RowIndex = dgvColumnList.CurrentCellAddress.Y Then Exit For
         Next
 
         Call selectColumnListOneLine()
@@ -674,10 +678,12 @@ Partial Public Class frmMain
         End If
 
         ' The flag stops SelectionChanged from running again because of the selection made on the
-        ' next line.
+        ' next lines. The rows selected before are cleared first (Mono keeps them selected).
         g_bIgnoreThisEvent = True
+        dgvColumnList.ClearSelection()
         dgvColumnList.Rows(nRow).Selected = True
         m_nSelectedRow = nRow
+        g_nRowNow = nRow
         g_bIgnoreThisEvent = False
 
         ' In move-only mode just the highlight changes. The current ID and the results stay as

@@ -3,7 +3,8 @@ Partial Public Class frmMain
 
     Dim g_nGraphListClm(2) As Integer
     Dim g_nRowNow As Integer = 0
-    Dim g_nClmNow As Integer = -1
+    ' 0 before the first click: Mono raises CellMouseDown after a bound list has selected the clicked row.
+    Dim g_nClmNow As Integer = 0
     Dim g_nNCBaseRow As Integer = -1
     Dim g_nNCBaseClm As Integer = -1
     Dim g_nPillarRow As Integer = -1

@@ -406,6 +406,7 @@ Partial Public Class frmMain
                     showDGVColumnListFromDBPillarList(-1)
                     'デフォルト
                     gDefine.m_nManagementID = gCommon.ValEx(dgvColumnList.Rows(0).Cells(0).Value)
+                    changeDGVColumnListRow(0, True)
                     ' Column name grouping runs only after an import, before all columns are calculated, since it rebuilds their bars.
                     If bMode = True Then 'インポートの時
                         doCNameGroup(1)

@@ -1200,7 +1200,7 @@ Partial Class frmMain
         '
         Me.btnPillar.Location = New System.Drawing.Point(3, 3)
         Me.btnPillar.Name = "btnPillar"
-        Me.btnPillar.Size = New System.Drawing.Size(189, 21)
+        Me.btnPillar.Size = New System.Drawing.Size(189, 23)
         Me.btnPillar.TabIndex = C_CLMCORT
         Me.btnPillar.Text = "柱型部情報"
         Me.btnPillar.UseVisualStyleBackColor = True

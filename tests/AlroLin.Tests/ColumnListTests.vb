@@ -82,6 +82,62 @@ Public Class ColumnListTests
     End Sub
 
     <Fact>
+    Public Sub ClickedRowBecomesCurrentAndTakesTheEdit()
+        Dim frm = Doc()
+        Dim g = frm.dgvColumnList
+        ' The list opened again while another row was current: the first row is current, and its own cell is edited.
+        Click(frm, 2, 5)
+        m_answers.Answer(Path.Combine(Path.GetTempPath(), "columnlist.ncp"))
+        TestApp.Invoke(frm, "mnuFileOpen_Click", frm, EventArgs.Empty)
+        Click(frm, 0, 5, True)
+        Assert.Equal("C1", frm.txtColumnInfo.Text)
+        frm.txtColumnInfo.Text = "K1"
+        TestApp.Invoke(frm, "txtColumnInfo_KeyDown", frm.txtColumnInfo, New KeyEventArgs(Keys.Enter))
+        Assert.Equal({"K1", "K1"}, {Cells(g, 0)(5), Stored("PillarName", 1)})
+        ' In edit mode the new row, once picked, gives way to the row clicked next.
+        frm.mnuEditColumnEdit.PerformClick()
+        Click(frm, 3, 5)
+        Click(frm, 1, 5)
+        Assert.Equal(3, gDefine.m_nManagementID)
+        Assert.Equal({1}, g.SelectedCells.Cast(Of DataGridViewCell).Select(Function(c) c.RowIndex).Distinct())
+    End Sub
+
+    <Fact>
+    Public Sub LeavingEditModeWithTheNewRowCurrentTakesTheLastColumn()
+        Dim frm = Doc()
+        frm.mnuEditColumnEdit.PerformClick()
+        Click(frm, 3, 5)
+        frm.mnuEditColumnEdit.PerformClick()
+        Assert.Equal(2, gDefine.m_nManagementID)
+        Click(frm, 0, 5)                        ' the list still answers
+        Assert.Equal(1, gDefine.m_nManagementID)
+        ' Deleting the last column selects the column above it, not the new row.
+        frm.mnuEditColumnEdit.PerformClick()
+        Click(frm, 2, 5)
+        m_answers.Answer(DialogResult.Yes)
+        frm.mnuEditColumnDelete.PerformClick()
+        Assert.Equal(3, gDefine.m_nManagementID)
+        frm.mnuEditColumnEdit.PerformClick()
+        Assert.IsType(Of BindingSource)(frm.dgvColumnList.DataSource)
+        Assert.Equal(3, gDefine.m_nManagementID)
+    End Sub
+
+    <Fact>
+    Public Sub NewColumnTakesItsFirstStressAfterAnotherMode()
+        Dim frm = Doc()
+        Click(frm, 2, 5)                        ' C2 赤2
+        frm.mnuEditColumnEdit.PerformClick()
+        Click(frm, 3, 5)
+        m_answers.Answer(New Action(Of Form)(Sub(f) DirectCast(f, frmSelectNCBase).btnOK.PerformClick()))
+        TestApp.Invoke(frm, "btnNCBase_Click", frm, EventArgs.Empty)
+        Assert.Equal("赤1", Cells(frm.dgvColumnList, 3)(8))
+        GridJobTests.Entry(frm.dgvNCBaseGraphList, 3, 3, "800")
+        Assert.Equal("800", mdlDB.execSQLScalar("SELECT X_AxialStressLong FROM Tm_StrengthCaluculationSI WHERE ManagementID = 4") & "")
+        Assert.Equal("800.00", frm.dgvNCBaseGraphList(3, 3).Value)
+        Assert.StartsWith("OK", frm.dgvNCBaseGraphList(12, 3).Value)     ' M judgement of the typed row
+    End Sub
+
+    <Fact>
     Public Sub NewRowTakesTheNextIDAndThePickedBase()
         Dim frm = Doc()
         Dim g = frm.dgvColumnList

@@ -21,7 +21,7 @@ Public Class GridJobTests
     End Function
 
     ''' <summary>Types a value into a cell and presses Enter, as a user does.</summary>
-    Private Shared Sub Entry(ByVal g As DataGridView, ByVal c As Integer, ByVal r As Integer, ByVal s As String)
+    Friend Shared Sub Entry(ByVal g As DataGridView, ByVal c As Integer, ByVal r As Integer, ByVal s As String)
         g.CurrentCell = g(c, r)
         Assert.True(g.BeginEdit(True))
         g.EditingControl.Text = s
@@ -50,6 +50,16 @@ Public Class GridJobTests
         gDefine.m_dirty = False
         Entry(g, 3, 3, "300.001")               ' the same value at two decimals changes nothing
         Assert.False(gDefine.m_dirty)
+    End Sub
+
+    <Fact>
+    Public Sub TypedStressShowsTheNumberUsed()
+        Dim frm = Doc(2)
+        Entry(frm.dgvNCBaseGraphList, 3, 3, "800")
+        Entry(frm.dgvPillarGraphList, 3, 4, "150")
+        Entry(frm.dgvPillarGraphList, 3, 4, "abc")
+        Assert.Equal({"800.00", "0.00"}, {frm.dgvNCBaseGraphList(3, 3).Value, frm.dgvPillarGraphList(3, 4).Value})
+        Assert.Equal(0.0, Val(Stored("X_AxialStressEarthquake", "Tm_StrengthCaluculationSI2")))     ' 150 before
     End Sub
 
     <Fact>

@@ -128,6 +128,17 @@ Public Class SettingsTests
     End Sub
 
     <Fact>
+    Public Sub PedestalButtonShowsItsCaption()
+        Dim b = OpenDocument().btnPillar
+        Assert.Equal("柱型部情報(赤1)", b.Text)
+        Using bmp As New Bitmap(b.Width, b.Height)
+            b.DrawToBitmap(bmp, New Rectangle(Point.Empty, b.Size))
+            ' dark pixels inside the border
+            Assert.Contains(Enumerable.Range(3, b.Width - 6), Function(x) Enumerable.Range(3, b.Height - 6).Any(Function(y) bmp.GetPixel(x, y).GetBrightness() < 0.5))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PedestalWithJutOutIsStoredAndRecalculated()
         Dim frm = OpenDocument()
         TestApp.Invoke(frm, "changeDGVColumnListRow", 1, False)       ' C3 青
