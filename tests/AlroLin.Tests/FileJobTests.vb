@@ -22,16 +22,19 @@ Public Class FileJobTests
         Return strPath
     End Function
 
+    ''' <summary>The first column's section of an import file: CSIZE|MCST|BPNAME.</summary>
+    Private Const SECTION1 As String = "B,300,300,9,9|BCR295,295|PS-300-4-24"
+
     ''' <summary>
     ''' An import file (jobs.md §7.2) of strApp: columns strName1.. on X strLabel1.., Y1; long-term N = nN, seismic M = 40;
     ''' the columns after the first of strSection2 (CSIZE|MCST|BPNAME).
     ''' </summary>
     Private Shared Function ImportFile(strApp As String, nColumns As Integer, Optional nN As Integer = 300, Optional strName As String = "C",
                                        Optional strLabel As String = "X", Optional strHead As String = "UNIT,1",
-                                       Optional strSection2 As String = "B,300,300,9,9|BCR295,295|PS-300-4-24") As String
+                                       Optional strSection2 As String = SECTION1) As String
         Dim lines As New List(Of String) From {"APP," & strApp, "TITLE,工事A", strHead, "MCON,24", "BPANX," & strLabel & "1," & strLabel & "2," & strLabel & "3", "BPANY,Y1"}
         For i As Integer = 1 To nColumns
-            Dim sec() As String = If(i = 1, "B,300,300,9,9|BCR295,295|PS-300-4-24", strSection2).Split("|"c)
+            Dim sec() As String = If(i = 1, SECTION1, strSection2).Split("|"c)
             lines.AddRange({"CAXIS," & i & ",1", "CNAME," & strName & i, "CSIZE," & sec(0), "MCST," & sec(1), "BPNAME," & sec(2),
                             "BPLL," & nN & ",10,5,10,5", "BPEXL,0,40,30,40,30", "BPEXR,0,-40,-30,-40,-30", "BPEYL,0,40,30,40,30", "BPEYR,0,-40,-30,-40,-30", ""})
         Next

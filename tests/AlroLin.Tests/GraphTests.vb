@@ -5,7 +5,7 @@ Imports CTFZSYS
 Public Class GraphTests
 
     ' Bounds of the dark pixels of img inside area.
-    Private Shared Function ink(ByVal img As Image, Optional ByVal area As Rectangle = Nothing) As Rectangle
+    Friend Shared Function ink(ByVal img As Image, Optional ByVal area As Rectangle = Nothing) As Rectangle
         Dim b As Bitmap = img
         If area.IsEmpty Then area = New Rectangle(0, 0, b.Width, b.Height)
         Dim x0 = Integer.MaxValue, y0 = Integer.MaxValue, x1 = -1, y1 = -1

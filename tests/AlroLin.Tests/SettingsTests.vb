@@ -133,8 +133,7 @@ Public Class SettingsTests
         Assert.Equal("柱型部情報(赤1)", b.Text)
         Using bmp As New Bitmap(b.Width, b.Height)
             b.DrawToBitmap(bmp, New Rectangle(Point.Empty, b.Size))
-            ' dark pixels inside the border
-            Assert.Contains(Enumerable.Range(3, b.Width - 6), Function(x) Enumerable.Range(3, b.Height - 6).Any(Function(y) bmp.GetPixel(x, y).GetBrightness() < 0.5))
+            Assert.False(GraphTests.ink(bmp, New Rectangle(3, 3, b.Width - 6, b.Height - 6)).IsEmpty)     ' dark pixels inside the border
         End Using
     End Sub
 
