@@ -90,10 +90,10 @@ Module StressGraph
 
     End Sub
     ''' <summary>
-    ''' cx and cy are Integer, so the long-term point is rounded to whole units before it is
-    ''' plotted. Circles and squares keep the fractional value.
+    ''' cx and cy are Double, so the long-term point keeps the fractional value, as circles and
+    ''' squares do.
     ''' </summary>
-    Private Sub NCaddTriangle(ByRef objGin As fzGraph, ByVal objPic As PictureBox, ByVal cx As Integer, ByVal cy As Integer, ByVal dSize As Double)
+    Private Sub NCaddTriangle(ByRef objGin As fzGraph, ByVal objPic As PictureBox, ByVal cx As Double, ByVal cy As Double, ByVal dSize As Double)
 
         Dim x As Double
         Dim y As Double
@@ -780,9 +780,9 @@ Module StressGraph
             Case Else
                 dLongStep = 1 * dBase
         End Select
-        ' The small step is a fifth of the long step, rounded to a whole number. For example, a
+        ' The small step is a fifth of the long step. For example, a
         ' range of 15 has a long step of 5 and a small step of 1.
-        dSmallStep = Round(dLongStep / 5, 0)
+        dSmallStep = dLongStep / 5
 
     End Sub
 
