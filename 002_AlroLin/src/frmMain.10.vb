@@ -34,6 +34,8 @@ Partial Public Class frmMain
         Catch e As Exception
             youso = 0
             MsgBox(e.ToString)
+            sRed.Close()
+            Return False
         End Try
         sRed.Close()
 
