@@ -450,8 +450,8 @@ Partial Public Class frmMain
         End If
         updateDBPillarByID(m_nManagementID, 3)                      '柱情報のテーブルtm_pillarcalcの指定したＩＤのフィールドを更新 2011.11.10
 
-        changeColumnListPillarResultID(m_nManagementID)
         CalculateOneColumn(m_nManagementID, True)                   '指定されたレコードに対応するDBの更新 2011.11.10
+        changeColumnListPillarResultID(m_nManagementID)
         setColumnToTextBox()
     End Sub
     '設計条件があるのに、柱情報を入れたいと思っても
