@@ -234,10 +234,10 @@ Partial Public Class frmMain
                 pPillar.nCaseHandbookBase = CInt(getDtInteger(dt, "caseHandbookBase", 0))
                 pPillar.nJutOutLength = CInt(getDtInteger(dt, "JutOutLength", 0))
 
-                pPillar.nBaseStirDiameter = CInt((getDtString(dt, "BaseStirDiameter", 0)))
+                pPillar.nBaseStirDiameter = CInt((Val(getDtString(dt, "BaseStirDiameter", 0))))
                 pPillar.strBaseStirMaterial = getDtString(dt, "BaseStirMaterial", 0)
-                pPillar.nBaseStirNum = CInt((getDtString(dt, "BaseStirNum", 0)))
-                pPillar.nBaseStirPitch = CInt((getDtString(dt, "BaseStirPitch", 0)))
+                pPillar.nBaseStirNum = CInt((Val(getDtString(dt, "BaseStirNum", 0))))
+                pPillar.nBaseStirPitch = CInt((Val(getDtString(dt, "BaseStirPitch", 0))))
 
                 pPillar.nFootingbeamRadius = CInt((getDtInteger(dt, "FootingbeamRadius", 0)))
                 pPillar.strFootingbeamMaterial = getDtString(dt, "FootingbeamMaterial", 0)
@@ -549,7 +549,10 @@ Partial Public Class frmMain
         ' 背景を描く
         cb = New System.Drawing.SolidBrush(e.CellStyle.BackColor)
         e.Graphics.FillRectangle(cb, rect)
-        e.Graphics.DrawRectangle(New System.Drawing.Pen(objDGV.GridColor), rect)
+        cb.Dispose()
+        Using pn As New System.Drawing.Pen(objDGV.GridColor)
+            e.Graphics.DrawRectangle(pn, rect)
+        End Using
 
         TextRenderer.DrawText(e.Graphics, strCelString, e.CellStyle.Font, rect, colorFore, TextFormatFlags.HorizontalCenter Or TextFormatFlags.VerticalCenter)
 
