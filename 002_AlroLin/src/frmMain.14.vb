@@ -66,12 +66,15 @@ Partial Public Class frmMain
         'グループ項目を設定
         Dim bEnableGroup As Boolean = enableGroup()
 
-        Dim nRec As Integer = Val(execSQLScalar("SELECT COUNT(*) FROM [Tm_PillarList]"))
+        Dim dtID As DataTable = Nothing
+        getDataTable(dtID, m_da, "t_ManagementID", "SELECT [ManagementID] FROM [Tm_PillarList] ORDER BY [ManagementID]")
 
         m_nCalcEntryLevel = 3
-        ' The same index i is used to load the pillar and to write it back, so each pass updates
-        ' the record it has just read.
-        For i As Integer = 1 To nRec
+        ' The same ID i is used to load the pillar and to write it back, so each pass updates
+        ' the record it has just read. The IDs are read from the list, as they have gaps after a
+        ' column is deleted.
+        For Each rowID As DataRow In dtID.Rows
+            Dim i As Integer = rowID.Item("ManagementID")
             Call getPillarfromDBPillarList(i, m_pillar)
             Dim sColumnGroup As String = ""
             ' The group name is mode prefix + column name, plus 圧 or 引 when compression and
@@ -103,7 +106,7 @@ Partial Public Class frmMain
             Call updateDBPillarByID(i, 4)
             Call updateDBPillarByID(i, 8)
 
-        Next i
+        Next
 
         Call showFrmMessage(False, "")
         Call showStatusMessage("", "control")
