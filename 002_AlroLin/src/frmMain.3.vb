@@ -799,7 +799,6 @@ Partial Public Class frmMain
             '   右
             If (m_sArrOneColumnNCBaseGraphList(9, nCP).IndexOf("NG") >= 0) Then
                 bOK_ALL1L = False
-                bOK_ALL1R = False
             End If
             If (m_sArrOneColumnNCBaseGraphList(10, nCP).IndexOf("NG") >= 0) Then
                 bOK_ALL1R = False
