@@ -489,7 +489,7 @@ Partial Public Class frmMain
 
             ' "S-NG" contains NG and so sets 0. "S-OK" and "A-OK" leave judge2 as it is.
             If gDefine.m_sArrOneColumnPillarGraphList(C_CLMCORT, i).IndexOf("NG") >= 0 Then
-                judge2 = 0
+                judge2 = Math.Min(judge2, 0)
             End If
             If gDefine.m_sArrOneColumnPillarGraphList(C_CLMCORT, i).IndexOf("不可") >= 0 Then
                 judge2 = -1
