@@ -644,7 +644,10 @@ Partial Public Class frmMain
                     sWriter.Close()
                 End If
             End If
+        Else
+            ErrRet = False
         End If
+        FileReadWriteMulti = ErrRet
     End Function
 
 End Class
