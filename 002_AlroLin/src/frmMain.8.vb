@@ -57,6 +57,8 @@ Partial Public Class frmMain
         Catch e As System.Exception
             lngNCBase = 0
             MsgBox(e.ToString)
+            cStream.Close()
+            Return False
         End Try
         cStream.Close()
 
@@ -257,6 +259,7 @@ Partial Public Class frmMain
                                                              intCountNo)
                             ' Any negative read result aborts the whole open.
                             If nReadResult < 0 Then
+                                cStream.Close()
                                 Return False
                             End If
                         End If
@@ -270,6 +273,8 @@ Partial Public Class frmMain
             End While
         Catch e As System.Exception
             MsgBox(e.ToString)
+            cStream.Close()
+            Return False
         End Try
         cStream.Close()
         Dim dFc As Double
