@@ -62,6 +62,7 @@ Partial Public Class frmMain
                 ' The stored ColumnLoc text is matched against the labels for this row's calc
                 ' mode, and the file carries the position 0 to 3 instead of the text.
                 Dim nMode As Integer = getnCalcMode(dbTable1.Rows(i).Item("CalcMode"))
+                nColumn = 0
                 Select Case dbTable1.Rows(i).Item("ColumnLoc")
                     Case m_strColumnLoc(nMode, 0)
                         nColumn = 0
