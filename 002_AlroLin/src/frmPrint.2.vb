@@ -113,9 +113,9 @@ Partial Public Class frmPrint
                     e.HasMorePages = True
                 Else
                     e.HasMorePages = False
-                    ' -1 leaves the counter past the last page until Print or Preview resets it to
-                    ' 1.
-                    g_nColumnListPage = -1
+                    ' The counter goes back to 1, so a later run of the same document starts
+                    ' again from the first list page.
+                    g_nColumnListPage = 1
                 End If
             End If
 
