@@ -191,7 +191,7 @@ Partial Public Class frmPrint
         nStartRow = nRow * PR_LISTMAX
         Dim nShowRow As Integer
         nShowRow = g_nListRow - (PR_LISTMAX * nRow)
-        nShowRow = m_pVBraceInfo.Length
+        nShowRow = m_pVBraceInfo.Length - nStartRow
         If (nShowRow > PR_LISTMAX) Then nShowRow = PR_LISTMAX
 
         clearAllImages(g_ginPrint, picPrint)
@@ -339,9 +339,11 @@ Partial Public Class frmPrint
         Dim dTensT As Double
         Dim dShearR As Double
 
-        ' The loop stops at Length - 2, so the last element of m_pVBraceInfo is never drawn. Each
-        ' row is drawn at nTop + dData * i.
-        For i = 0 To m_pVBraceInfo.Length - 2
+        ' The loop stops at Length - 2, so the last element of m_pVBraceInfo is never drawn. It
+        ' covers at most nShowRow entries from nStartRow. Each row is drawn at nTop + dData * i,
+        ' with nTop shifted so that entry nStartRow lands on the first row.
+        nTop -= dData * nStartRow
+        For i = nStartRow To Math.Min(nStartRow + nShowRow, m_pVBraceInfo.Length - 1) - 1
             ' Data x steps differ from the border positions because values are PadLeft-ed. Moving
             ' a border does not move its values.
             dX = 2
