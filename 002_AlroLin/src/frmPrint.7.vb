@@ -106,11 +106,12 @@ Partial Public Class frmPrint
     Private Sub btnSlab_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSlab.Click
         If g_bShowSlab = True Then
             'スラブ表示を消す
+            setFloorButton(False)
             drawCurrentPage(True)
             g_bShowSlab = False
         Else
             '階EXDATAを確認
-            setPrintFloorSlab()
+            If Not setPrintFloorSlab() Then Exit Sub
             'スラブを表示
             setFloorButton(True)
             drawSlabPage(g_nSlabCurrentPage)
