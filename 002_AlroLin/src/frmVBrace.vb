@@ -63,7 +63,7 @@ Public Class frmVBrace
         Call setDGVGraphListTitle()
         Call showVBraceDGV()
         Call addVBraceEmptyRow()
-        ' RowsAdded colours only rows above index 2, so the first data row is coloured here.
+        ' RowsAdded also colours rows from index 2; the first data row is coloured here as well.
         Call setDGVBackgroundColor(dgvVBraceList, 2)
     End Sub
 
@@ -350,8 +350,10 @@ Public Class frmVBrace
                 writeColor = Color.White
         End Select
 
-        e.Graphics.FillRectangle(New SolidBrush(e.CellStyle.BackColor), rect)
-        e.Graphics.DrawRectangle(New Pen(objDGV.GridColor), rect)
+        Using br As New SolidBrush(e.CellStyle.BackColor), pn As New Pen(objDGV.GridColor)
+            e.Graphics.FillRectangle(br, rect)
+            e.Graphics.DrawRectangle(pn, rect)
+        End Using
 
         TextRenderer.DrawText(e.Graphics, strCelString, e.CellStyle.Font, _
             rect, writeColor, TextFormatFlags.HorizontalCenter _
@@ -384,8 +386,8 @@ Public Class frmVBrace
     End Sub
 
     Private Sub dgvVBraceList_RowsAdded(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewRowsAddedEventArgs) Handles dgvVBraceList.RowsAdded
-        ' Skips the title rows and index 2, which initVBraceList colours.
-        If e.RowIndex > 2 Then
+        ' Skips the two title rows.
+        If e.RowIndex >= 2 Then
             Call setDGVBackgroundColor(dgvVBraceList, e.RowIndex)
         End If
     End Sub
@@ -478,7 +480,7 @@ Public Class frmVBrace
         Dim nCol As Integer
         Dim bResult As Boolean = True
         If g_nRowEdited >= 2 Then
-            If g_nClmEdited >= 2 Then
+            If g_nClmEdited >= 0 Then
                 ' Only completing the last row appends a blank row, so editing earlier rows never
                 ' adds one.
                 If g_nRowEdited = dgvVBraceList.Rows.Count - 1 Then
@@ -689,9 +691,8 @@ Public Class frmVBrace
                 dgvVBraceList.Rows.RemoveAt(i)
             Next
 
+            Call addVBraceEmptyRow()
         End If
-
-        Call addVBraceEmptyRow()
     End Sub
 
     Private Sub setDGVtoVBraceData()
@@ -814,6 +815,7 @@ Public Class frmVBrace
 
         Call printFrm.subSetForm(5)
         printFrm.ShowDialog()
+        printFrm.Dispose()
 
     End Sub
 
