@@ -32,9 +32,9 @@ Public Class fzFunc
     Private Function cGosa(ByVal dVal As Double) As Double
 
         If 0 < dVal Then
-            cGosa = (dVal * 100000 + 0.5) / 100000
+            cGosa = Int(dVal * 100000 + 0.5) / 100000
         Else
-            cGosa = (dVal * 100000 + 0.5) / 100000
+            cGosa = Fix(dVal * 100000 - 0.5) / 100000
         End If
 
     End Function
@@ -432,8 +432,8 @@ Public Class fzFunc
             k2 = Math.Tan(a2 / 180 * Math.PI)
         End If
 
-        If k1 = k2 Then
-            GetIntersectionAngle = True
+        If k1 = k2 And ret = False Then
+            GetIntersectionAngle = False
             Exit Function
         End If
 
