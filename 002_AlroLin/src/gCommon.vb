@@ -1216,7 +1216,7 @@ Module gCommon
             ' outside the Integer range throw OverflowException when assigned.
             roundEx = Int(dVal + 0.5#)
         Else
-            roundEx = Int(dVal - 0.5#)
+            roundEx = Fix(dVal - 0.5#)
         End If
 
     End Function
@@ -3669,7 +3669,7 @@ Module gCommon
     End Sub
 
     ''' <summary>
-    ''' Plain square of side W1 from the 4-bolt table, with no cut corner. drawPlate12 always passes
+    ''' Plain square of side W1 from the one-hole W1 table, with no cut corner. drawPlate12 always passes
     ''' angle 0.
     ''' </summary>
     Private Sub drawPlate12MidType(ByRef objGin As fzGraph, ByVal dx0 As Double, ByVal dy0 As Double, ByVal dAng As Double)
@@ -3678,7 +3678,7 @@ Module gCommon
         Dim y1 As Double
         Dim x2 As Double
         Dim y2 As Double
-        Dim dW1 As Double = m_htBF4W1(m_pNCModel.strNCBoltSize)
+        Dim dW1 As Double = m_htHoleOneW1(m_pNCModel.strNCBoltSize)
 
         x1 = -dW1 / 2
         y1 = -dW1 / 2
