@@ -166,6 +166,7 @@ Module gPillarLine
             Call subCALP(d, Thick, SIGY, NY, MY, MP)
             Call subDRAWPF(objGin, objPic, d, Thick, SIGY, NY, MY, MP, lngNMax, lngNMin, lngMMax, sngYMax, sngYMin, sngXMax, bPillerLine)
         End If
+        fncCalcPillarLine = True
 
     End Function
 
