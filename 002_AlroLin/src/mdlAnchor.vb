@@ -308,14 +308,14 @@ Module mdlAnchor
         g_dTY = g_dValueF_cm * m_htBoltAs(m_pNCModel.strNCBoltSize)
         g_dTU = g_dValueF_cm * m_htBoltAb(m_pNCModel.strNCBoltSize)
 
-        ' Substring(2) below needs at least two characters, so a short material string falls back
-        ' to the pillar's own material.
+        ' A material string shorter than three characters is shown and falls back to the pillar's
+        ' own material.
         If g_strMainMaterial.Length < 3 Then
             MsgBox(g_strMainMaterial)
             g_strMainMaterial = m_pillar.strReinforcementMaterial
         End If
         ' The strength is read from the third character on: "SD345" gives 34.5.
-        g_dFSD = Val(g_strMainMaterial.Substring(2)) / 10
+        g_dFSD = Val(Mid(g_strMainMaterial, 3)) / 10
         g_dAT = m_htReinCrossSec(m_strReinMain)
         g_dPSI = m_htCircumference(m_strReinMain)
 
