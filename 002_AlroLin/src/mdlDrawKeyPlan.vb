@@ -402,13 +402,13 @@ Module mdlDrawKeyPlan
                 x1 = g_prOffX + nXMark * dTextExY
                 y1 = g_prOffY + nYMark * dTextOffY
 
-                KPaddKeyList(x1, y1, nManagementID, g_strStrength)
+                If nXMark >= 0 And nYMark >= 0 Then KPaddKeyList(x1, y1, nManagementID, g_strStrength)
 
 
             Next
         End If
 
-        moveHome(0.9)
+        If bHome Then moveHome(0.9) Else Redraw()
 
     End Sub
 
