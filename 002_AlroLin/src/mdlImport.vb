@@ -154,7 +154,11 @@ Module mdlImport
                     Else
                         '④通り芯記号のみの登録
                         If StrText <> "" Then
-                            gy = StrText
+                            If StrText.IndexOf(",") >= 0 Then
+                                gy = "(名称なし)"
+                            Else
+                                gy = StrText
+                            End If
                         Else
                             gy = i.ToString
                         End If
@@ -666,7 +670,7 @@ LX:
         ' 0 means the user has not been asked yet. The answer is returned by reference, so the
         ' dialog appears at most once per import: 1 converts the name and 2 keeps it.
         If nCngNCName = 0 Then
-            If strTemp.Substring(0, 2) = "K2" Or strTemp.Substring(0, 2) = "M2" Then
+            If strTemp.StartsWith("K2") Or strTemp.StartsWith("M2") Then
                 frmConvMessage.Text = frmMain.Text
                 frmConvMessage.ShowDialog()
                 If frmConvMessage.bResult = True Then
@@ -679,19 +683,19 @@ LX:
 
         If nCngNCName = 1 Then
             ' The character at index 7 picks which new prefix K2 and M2 get.
-            If strTemp.Substring(7, 1) = "4" Then
+            If Mid(strTemp, 8, 1) = "4" Then
                 '変換する
-                If strTemp.Substring(0, 2) = "K2" Then
+                If strTemp.StartsWith("K2") Then
                     strTemp = "PS" & strTemp.Substring(2)
                 End If
-                If strTemp.Substring(0, 2) = "M2" Then
+                If strTemp.StartsWith("M2") Then
                     strTemp = "PC" & strTemp.Substring(2)
                 End If
             Else
-                If strTemp.Substring(0, 2) = "K2" Then
+                If strTemp.StartsWith("K2") Then
                     strTemp = "PK" & strTemp.Substring(2)
                 End If
-                If strTemp.Substring(0, 2) = "M2" Then
+                If strTemp.StartsWith("M2") Then
                     strTemp = "PM" & strTemp.Substring(2)
                 End If
             End If
