@@ -401,6 +401,7 @@ Stage4:
                 ' gives (4+4)*2-4 = 12 bars.
                 dblSsigma_y_2 = ((gDefine.m_pillar.nReinforcementNumberX + gDefine.m_pillar.nReinforcementNumberY) * 2 - 4) * boltSecendArea
 
+                nUltimateBase = CInt(k_o * 1000)
                 gDefine.m_pilN1(nACase) = 0.4 * (gDefine.m_pillar.dPillarSize * 0.1 * gDefine.m_pillar.dPillarSize * 0.1) * (nUltimateBase * 0.001)
                 gDefine.m_pilN2(nACase) = 0
                 gDefine.m_pilN3(nACase) = -dblSsigma_y_2 * dblNSigma_y
