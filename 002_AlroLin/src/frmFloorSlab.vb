@@ -169,5 +169,6 @@ Public Class frmFloorSlab
             printFrm.subSetForm(g_nType)
         End If
         printFrm.ShowDialog()
+        printFrm.Dispose()
     End Sub
 End Class

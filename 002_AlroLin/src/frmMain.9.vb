@@ -466,6 +466,7 @@ Partial Public Class frmMain
         showStatusMessage("", "control")
 
         frmP.ShowDialog()
+        frmP.Dispose()
         ' This runs only after the modal print dialog has closed.
         CalculateOneColumn(m_nManagementID, True)  'MOD 2002/10/19
 
