@@ -710,7 +710,7 @@ Partial Public Class frmPrint
             Case 2 : drawHanreiB()
         End Select
 
-        moveHome()
+        If bHome Then moveHome() Else Redraw()
 
     End Sub
 
