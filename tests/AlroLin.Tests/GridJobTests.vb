@@ -72,6 +72,10 @@ Public Class GridJobTests
         Entry(frm.dgvNCBaseGraphList, 3, 3, "400")
         Assert.Equal({"400", "400"}, {Stored("X_AxialStressLong"), Stored("X_AxialStressLong", "Tm_StrengthCaluculationSI2")})
         Assert.Equal({"400.00", "OK"}, {frm.dgvPillarGraphList(3, 3).Value, frm.dgvPillarGraphList(12, 3).Value})
+        ' a bending NG leaves the shear 不可 in the key plan, though its row judges it NG
+        Entry(frm.dgvNCBaseGraphList, 4, 3, "200")
+        Assert.Equal({"NG", "NG"}, {frm.dgvPillarGraphList(12, 3).Value, frm.dgvPillarGraphList(13, 3).Value})
+        Assert.Equal("不可", gDefine.m_strAllStrengthKeyPlanRC(1, 6))
     End Sub
 
     <Fact>
