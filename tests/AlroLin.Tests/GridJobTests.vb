@@ -50,6 +50,10 @@ Public Class GridJobTests
         gDefine.m_dirty = False
         Entry(g, 3, 3, "300.001")               ' the same value at two decimals changes nothing
         Assert.False(gDefine.m_dirty)
+        ' the key plan's bending maximum shows NG, its shear maximum its ratio
+        Entry(g, 4, 3, "200")
+        Assert.Equal({"NG", "OK-F"}, {g(12, 3).Value, g(13, 3).Value})
+        Assert.Equal({"NG", " 0.14"}, {gDefine.m_strAllStrengthKeyplanNC(1, 3), gDefine.m_strAllStrengthKeyplanNC(1, 6)})
     End Sub
 
     <Fact>
