@@ -26,7 +26,7 @@ Public Class FileJobTests
     Private Const SECTION1 As String = "B,300,300,9,9|BCR295,295|PS-300-4-24"
 
     ''' <summary>
-    ''' An import file (jobs.md §7.2) of strApp: columns strName1.. on X strLabel1.., Y1; long-term N = nN, seismic M = 40;
+    ''' An import file of strApp: columns strName1.. on X strLabel1.., Y1; long-term N = nN, seismic M = 40;
     ''' the columns after the first of strSection2 (CSIZE|MCST|BPNAME).
     ''' </summary>
     Private Shared Function ImportFile(strApp As String, nColumns As Integer, Optional nN As Integer = 300, Optional strName As String = "C",
@@ -41,7 +41,7 @@ Public Class FileJobTests
         Return WriteFile("import.csv", lines)
     End Function
 
-    ''' <summary>A project file (jobs.md §7.3) of one column C1 on X1/Y1.</summary>
+    ''' <summary>A project file of one column C1 on X1/Y1.</summary>
     Private Shared Function ProjectFile(strVersion As String) As String
         Dim lines As New List(Of String) From {"[FileInfo]", "FileDate=2024/04/01", "[File Version]", "FileVersion=" & strVersion, "[Baseplate Info]", "EntryCounter=1"}
         For Each s As String In {"PillarName=C1", "XMark=1", "YMark=1", "PillarModel=□-300x300x9", "PillarMaterial=BCR295", "NCBaseModel=PS-300-4-24", "CalcMode=0",

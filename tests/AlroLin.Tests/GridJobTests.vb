@@ -36,7 +36,7 @@ Public Class GridJobTests
     Public Sub NCBaseGridStoresRecalculatesAndJudgesTypedStress()
         Dim frm = Doc(0)
         Dim g = frm.dgvNCBaseGraphList
-        Entry(g, 6, 3, "30")                    ' first entry: the stress row is inserted (D7: shear from column 6)
+        Entry(g, 6, 3, "30")                    ' first entry: the stress row is inserted (shear from column 6)
         Assert.Equal("30", Stored("X_ShearStressLong"))
         Entry(g, 3, 3, "300")                   ' then updated
         Entry(g, 3, 10, "200")
