@@ -88,13 +88,13 @@ Partial Public Class frmMain
         Dim strCName As String = ""
 
         For i As Integer = 0 To nPillarCount - 1
-            mdlImport.getCAXIS("CAXIS,", strAllStressArray(i, 0))
+            mdlImport.getCAXIS("CAXIS,", strAllStressArray(i, gEnum.EIMPORT_STRESS.eCOL_CAXIS))
             If mdlImport.g_intXnum <= 0 Or mdlImport.g_intYnum <= 0 Then
                 MsgBox("通り芯の設定が読み込めません。")
                 Exit Sub
             End If
 
-            mdlImport.getCNAME("CNAME,", strAllStressArray(i, 1), strCName)
+            mdlImport.getCNAME("CNAME,", strAllStressArray(i, gEnum.EIMPORT_STRESS.eCOL_CNAME), strCName)
 
             execSQL("UPDATE [Tm_PillarList]" &
                     " SET [PillarName] = '" & strCName & "'" &

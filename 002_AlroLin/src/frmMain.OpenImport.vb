@@ -157,11 +157,11 @@ Partial Public Class frmMain
         End If
 
         m_EnabelEltimateCalc = True         'Eltimate button Enabel 
-        ' Any row with a value in columns C_CLMREMARK (17) to 20 disables the ultimate
+        ' Any row with a value in the ultimate slots (17 to 20) disables the ultimate
         ' calculation. Exit For leaves only the inner loop, but the flag stays False. For strings,
         ' "<> Nothing" also treats "" as empty. A negative intResult skips the loop.
         For i As Integer = 0 To intResult - 1
-            For pCnt As Integer = C_CLMREMARK To 20
+            For pCnt As Integer = gEnum.EIMPORT_STRESS.eCOL_BPUXL To gEnum.EIMPORT_STRESS.eCOL_BPUYR
                 If strStress(i, pCnt) <> Nothing Then
                     m_EnabelEltimateCalc = False
                     Exit For

@@ -423,7 +423,7 @@ Partial Public Class frmMain
             m_pillar.nCalcMode = nCalcMode
             m_pillar.nColumnLoc = 2
 
-            getCAXIS("CAXIS,", strAllStressArray(lngFammIndex, 0))
+            getCAXIS("CAXIS,", strAllStressArray(lngFammIndex, gEnum.EIMPORT_STRESS.eCOL_CAXIS))
 
             ' A grid setup that cannot be read stops the whole import with -1, not just this
             ' column. Columns already stored remain.
@@ -433,22 +433,22 @@ Partial Public Class frmMain
                 Return rtn
             End If
 
-            getCNAME("CNAME,", strAllStressArray(lngFammIndex, 1), m_pillar.strPillarName)
+            getCNAME("CNAME,", strAllStressArray(lngFammIndex, gEnum.EIMPORT_STRESS.eCOL_CNAME), m_pillar.strPillarName)
 
             ' getCSIZE runs before getBPNAME and getMCST because both take the size variables it
             ' is given. A column whose CSIZE, BPNAME or MCST text cannot be read is skipped and
             ' uses no ID.
-            If Not getCSIZE("CSIZE,", strAllStressArray(lngFammIndex, 4), dbCsize1, dbCsize2, dbMCSTHeight, dbMCSTCJLength) Then
+            If Not getCSIZE("CSIZE,", strAllStressArray(lngFammIndex, gEnum.EIMPORT_STRESS.eCOL_PILAR_SIZE), dbCsize1, dbCsize2, dbMCSTHeight, dbMCSTCJLength) Then
                 Continue For
             End If
 
             '柱頭柱脚の設定
-            If Not getBPNAME("BPNAME,", strAllStressArray(lngFammIndex, 5), dbCsize1, dbCsize2, intColumnLoc) Then
+            If Not getBPNAME("BPNAME,", strAllStressArray(lngFammIndex, gEnum.EIMPORT_STRESS.eCOL_BPNAME), dbCsize1, dbCsize2, intColumnLoc) Then
                 Continue For
             End If
 
 
-            If getMCST("MCST,", strAllStressArray(lngFammIndex, 3), dbMCSTHeight, dbMCSTCJLength) = False Then
+            If getMCST("MCST,", strAllStressArray(lngFammIndex, gEnum.EIMPORT_STRESS.eCOL_MCST), dbMCSTHeight, dbMCSTCJLength) = False Then
                 Continue For
             End If
 

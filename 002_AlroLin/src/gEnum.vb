@@ -2,10 +2,9 @@ Option Explicit On
 
 Module gEnum
     ''' <summary>
-    ''' Second index of the import stress array strAllStressArray(row, 0 To 20). Slots 0, 1 and
-    ''' 3 to 5 are also read by number (makePillarListbyImport, overWriteCNAME); 17 to 20 hold the
-    ''' ultimate stresses whose presence turns the ultimate input assist off (NCBaseFileImport).
-    ''' Slots 2 and 16 are unused.
+    ''' Second index of the import stress array strAllStressArray(row, 0 To 20). Slots 17 to 20
+    ''' hold the ultimate stresses whose presence turns the ultimate input assist off
+    ''' (NCBaseFileImport). Slots 2 and 16 are unused.
     ''' </summary>
     Public Enum EIMPORT_STRESS
         eCOL_CAXIS = 0          '通り
