@@ -829,7 +829,7 @@ Partial Public Class frmMain
         If bOK_ALL1L = True Then
             ' Two decimals padded to width 5, e.g. 3.2 becomes " 3.20"; 12.345 becomes "12.35",
             ' already 5 wide.
-            m_strAllStrengthKeyplanNC(nManagementID, 3) = CStr(dResultL1.ToString("0.00")).PadLeft(5)
+            m_strAllStrengthKeyplanNC(nManagementID, 3) = dResultL1.ToString("0.00").PadLeft(5)
         Else
             ' On NG the value is replaced, but the case name and code of the largest row are still
             ' written below.
@@ -840,7 +840,7 @@ Partial Public Class frmMain
         m_strAllStrengthKeyplanNC(nManagementID, 5) = strLCodeL1
 
         If bOK_ALL1R = True Then
-            m_strAllStrengthKeyplanNC(nManagementID, 6) = CStr(dResultR1.ToString("0.00")).PadLeft(5)
+            m_strAllStrengthKeyplanNC(nManagementID, 6) = dResultR1.ToString("0.00").PadLeft(5)
         Else
             m_strAllStrengthKeyplanNC(nManagementID, 6) = "NG"
         End If
