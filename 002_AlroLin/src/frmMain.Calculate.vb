@@ -308,20 +308,20 @@ Partial Public Class frmMain
 #Region " ColumnList "
     Private Sub paintColumnNum(ByVal nRow As Integer)
         ' Columns 1 and 3 hold XNo and YNo, and a "0" mark is greyed out.
-        If dgvColumnList.Item(1, nRow).Value = "0" Then
-            dgvColumnList.Item(1, nRow).Style.BackColor = Color.LightGray
-            dgvColumnList.Item(1, nRow).Style.ForeColor = Color.White
+        If dgvColumnList.Item(C_CLMXNO, nRow).Value = "0" Then
+            dgvColumnList.Item(C_CLMXNO, nRow).Style.BackColor = Color.LightGray
+            dgvColumnList.Item(C_CLMXNO, nRow).Style.ForeColor = Color.White
         Else
-            dgvColumnList.Item(1, nRow).Style.BackColor = Color.White
-            dgvColumnList.Item(1, nRow).Style.ForeColor = Color.Black
+            dgvColumnList.Item(C_CLMXNO, nRow).Style.BackColor = Color.White
+            dgvColumnList.Item(C_CLMXNO, nRow).Style.ForeColor = Color.Black
         End If
 
-        If dgvColumnList.Item(3, nRow).Value = "0" Then
-            dgvColumnList.Item(3, nRow).Style.BackColor = Color.LightGray
-            dgvColumnList.Item(3, nRow).Style.ForeColor = Color.White
+        If dgvColumnList.Item(C_CLMYNO, nRow).Value = "0" Then
+            dgvColumnList.Item(C_CLMYNO, nRow).Style.BackColor = Color.LightGray
+            dgvColumnList.Item(C_CLMYNO, nRow).Style.ForeColor = Color.White
         Else
-            dgvColumnList.Item(3, nRow).Style.BackColor = Color.White
-            dgvColumnList.Item(3, nRow).Style.ForeColor = Color.Black
+            dgvColumnList.Item(C_CLMYNO, nRow).Style.BackColor = Color.White
+            dgvColumnList.Item(C_CLMYNO, nRow).Style.ForeColor = Color.Black
         End If
     End Sub
 
@@ -383,7 +383,7 @@ Partial Public Class frmMain
         dgvColumnList.DataSource = bs
         ' Index 16 is the jut-out column from the SELECT. Renaming it after binding gives a
         ' two-line header, and the IIF in the query shows zero lengths as blank.
-        dt.Columns(16).ColumnName = "突出" + vbCrLf + "(cm)"
+        dt.Columns(C_CLMJUTOUT).ColumnName = "突出" + vbCrLf + "(cm)"
 
         paintDGVColumnList()
 

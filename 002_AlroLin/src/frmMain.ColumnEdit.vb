@@ -617,13 +617,13 @@ Partial Public Class frmMain
                         If dgvColumnList.Rows(g_nRowNow).Cells(C_CLMGROUP).Value = "." Then
 
                             Dim strGroupnameFromCalc As String
-                            strGroupnameFromCalc = dgvColumnList.Rows(g_nRowNow).Cells(8).Value
+                            strGroupnameFromCalc = dgvColumnList.Rows(g_nRowNow).Cells(C_CLMCALC).Value
                             ' The name is built as calc text + "." + column name, plus the first
                             ' character of the CorT cell when kept apart and the mode is not 青.
                             ' For example "赤1" and "C1" with 圧 give "赤1.C1圧", the same pattern
                             ' doCNameGroup uses.
-                            strGroupnameFromCalc = strGroupnameFromCalc + "." + dgvColumnList.Rows(g_nRowNow).Cells(5).Value
-                            If dgvColumnList.Rows(g_nRowNow).Cells(8).Value <> "青" Then
+                            strGroupnameFromCalc = strGroupnameFromCalc + "." + dgvColumnList.Rows(g_nRowNow).Cells(C_CLMPNAME).Value
+                            If dgvColumnList.Rows(g_nRowNow).Cells(C_CLMCALC).Value <> "青" Then
                                 If Me.m_bSepCorT = True Then
                                     strText = dgvColumnList.Rows(g_nRowNow).Cells(C_CLMCORT).Value
                                     strGroupnameFromCalc = strGroupnameFromCalc & strText.Substring(0, 1)

@@ -188,7 +188,7 @@ Partial Public Class frmMain
 
             If nRowPos >= 0 Then
                 '位置
-                dgvColumnList.Item(9, nRowPos).Value = m_strColumnLoc(m_pillar.nCalcMode, m_pillar.nColumnLoc)
+                dgvColumnList.Item(C_CLMLOC, nRowPos).Value = m_strColumnLoc(m_pillar.nCalcMode, m_pillar.nColumnLoc)
 
                 dgvColumnList.Item(C_CLMCORT, nRowPos).Value = m_strColumnCorT(m_pillar.nColumnCorT)
 
@@ -212,9 +212,9 @@ Partial Public Class frmMain
                 ' Column 16 shows the jut-out length only when it is positive. Otherwise the cell
                 ' is blank.
                 If Val(m_pillar.nJutOutLength) > 0 Then
-                    setdgvColumnList(16, nRowPos, m_pillar.nJutOutLength)
+                    setdgvColumnList(C_CLMJUTOUT, nRowPos, m_pillar.nJutOutLength)
                 Else
-                    setdgvColumnList(16, nRowPos, "")                          'TIG計算で無い場合は空欄を表示
+                    setdgvColumnList(C_CLMJUTOUT, nRowPos, "")                          'TIG計算で無い場合は空欄を表示
                 End If
 
             End If

@@ -62,13 +62,13 @@ Partial Public Class frmMain
         Dim strPillerModel As String
         nSelectedRow = gCommon.getnSelectedRow(dgvColumnList)
         nRowCount = dgvColumnList.RowCount
-        strName = dgvColumnList.Item(1, nSelectedRow).Value
-        strPillerModel = dgvColumnList.Item(3, nSelectedRow).Value
+        strName = dgvColumnList.Item(C_CLMXNO, nSelectedRow).Value
+        strPillerModel = dgvColumnList.Item(C_CLMYNO, nSelectedRow).Value
         ' An existing entry only takes the new models. The direction and result columns are
         ' blanked because they were computed for the previous base.
         If bExist Then
-            dgvColumnList.Item(6, nSelectedRow).Value = gDefine.m_pillar.strPillarModel
-            dgvColumnList.Item(7, nSelectedRow).Value = gDefine.m_pillar.strNCBaseModel
+            dgvColumnList.Item(C_CLMPSIZE, nSelectedRow).Value = gDefine.m_pillar.strPillarModel
+            dgvColumnList.Item(C_CLMNCBASE, nSelectedRow).Value = gDefine.m_pillar.strNCBaseModel
             dgvColumnList.Item(C_CLMCORT, nSelectedRow).Value = ""
             dgvColumnList.Item(C_CLMRESNC_B, nSelectedRow).Value = ""
             dgvColumnList.Item(C_CLMRESNC_S, nSelectedRow).Value = ""
@@ -95,22 +95,22 @@ Partial Public Class frmMain
         myRow.CreateCells(dgvColumnList)
         myRow.Cells(0).Value = gDefine.m_nManagementID.ToString
         If m_pillar.strXMark = "0" Then
-            myRow.Cells(1).Value = ""
+            myRow.Cells(C_CLMXNO).Value = ""
         Else
-            myRow.Cells(1).Value = m_pillar.strXMark.ToString
+            myRow.Cells(C_CLMXNO).Value = m_pillar.strXMark.ToString
         End If
-        myRow.Cells(2).Value = getKeyPlanLabel("X", m_pillar.strXMark)
+        myRow.Cells(C_CLMXLABEL).Value = getKeyPlanLabel("X", m_pillar.strXMark)
         If m_pillar.strYMark = "0" Then
-            myRow.Cells(3).Value = ""
+            myRow.Cells(C_CLMYNO).Value = ""
         Else
-            myRow.Cells(3).Value = gDefine.m_pillar.strYMark.ToString
+            myRow.Cells(C_CLMYNO).Value = gDefine.m_pillar.strYMark.ToString
         End If
-        myRow.Cells(4).Value = getKeyPlanLabel("Y", m_pillar.strYMark)
-        myRow.Cells(5).Value = m_pillar.strPillarName
-        myRow.Cells(6).Value = m_pillar.strPillarModel
-        myRow.Cells(7).Value = m_pillar.strNCBaseModel
-        myRow.Cells(8).Value = m_strCalcMode(m_pillar.nCalcMode)
-        myRow.Cells(9).Value = m_strColumnLoc(m_pillar.nCalcMode, m_pillar.nColumnLoc)
+        myRow.Cells(C_CLMYLABEL).Value = getKeyPlanLabel("Y", m_pillar.strYMark)
+        myRow.Cells(C_CLMPNAME).Value = m_pillar.strPillarName
+        myRow.Cells(C_CLMPSIZE).Value = m_pillar.strPillarModel
+        myRow.Cells(C_CLMNCBASE).Value = m_pillar.strNCBaseModel
+        myRow.Cells(C_CLMCALC).Value = m_strCalcMode(m_pillar.nCalcMode)
+        myRow.Cells(C_CLMLOC).Value = m_strColumnLoc(m_pillar.nCalcMode, m_pillar.nColumnLoc)
         myRow.Cells(C_CLMCORT).Value = m_strColumnCorT(m_pillar.nColumnCorT)
         myRow.Cells(C_CLMRESNC_B).Value = m_pillar.strNCBendResult
         myRow.Cells(C_CLMRESNC_S).Value = m_pillar.strNCShearResult
@@ -118,7 +118,7 @@ Partial Public Class frmMain
         myRow.Cells(C_CLMRESRC_S).Value = m_pillar.strRCShearResult
         myRow.Cells(C_CLMGROUP).Value = m_pillar.strColumnGroup
         ' Column 16 shows "有" only when the jut-out length is nonzero.
-        myRow.Cells(16).Value = IIf(m_pillar.nJutOutLength = 0, "", "有")
+        myRow.Cells(C_CLMJUTOUT).Value = IIf(m_pillar.nJutOutLength = 0, "", "有")
         myRow.Cells(C_CLMREMARK).Value = m_pillar.strRemarks
         ' nRowCount was read before Add, so this loop blanks columns 1 to C_CLMREMARK of the row
         ' at the old count index. Column 0 is left as it is.

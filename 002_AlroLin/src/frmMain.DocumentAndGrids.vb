@@ -388,15 +388,15 @@ Partial Public Class frmMain
     ''' </summary>
     Private Sub setListColumnWidth()
         dgvColumnList.Columns(0).Width = 30
-        dgvColumnList.Columns(1).Width = 35
-        dgvColumnList.Columns(2).Width = 65
-        dgvColumnList.Columns(3).Width = 38
-        dgvColumnList.Columns(4).Width = 65
-        dgvColumnList.Columns(5).Width = 70
-        dgvColumnList.Columns(6).Width = 100
-        dgvColumnList.Columns(7).Width = 105
-        dgvColumnList.Columns(8).Width = 58
-        dgvColumnList.Columns(9).Width = 66
+        dgvColumnList.Columns(C_CLMXNO).Width = 35
+        dgvColumnList.Columns(C_CLMXLABEL).Width = 65
+        dgvColumnList.Columns(C_CLMYNO).Width = 38
+        dgvColumnList.Columns(C_CLMYLABEL).Width = 65
+        dgvColumnList.Columns(C_CLMPNAME).Width = 70
+        dgvColumnList.Columns(C_CLMPSIZE).Width = 100
+        dgvColumnList.Columns(C_CLMNCBASE).Width = 105
+        dgvColumnList.Columns(C_CLMCALC).Width = 58
+        dgvColumnList.Columns(C_CLMLOC).Width = 66
         dgvColumnList.Columns(C_CLMCORT).Width = 38
         dgvColumnList.Columns(C_CLMRESNC_B).Width = 30
         dgvColumnList.Columns(C_CLMRESNC_S).Width = 30
@@ -404,8 +404,8 @@ Partial Public Class frmMain
         dgvColumnList.Columns(C_CLMRESRC_S).Width = 30
         dgvColumnList.Columns(C_CLMGROUP).Width = 120
         ' Column 16 holds the projection length in cm, so it is right-aligned like a number.
-        dgvColumnList.Columns(16).Width = 40
-        dgvColumnList.Columns(16).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
+        dgvColumnList.Columns(C_CLMJUTOUT).Width = 40
+        dgvColumnList.Columns(C_CLMJUTOUT).DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
         dgvColumnList.Columns(C_CLMREMARK).Width = 100
 
         dgvColumnList.Columns(0).Visible = False    'ID列を隠す

@@ -157,8 +157,8 @@ Partial Public Class frmMain
 
             Dim index As Integer
             For index = 0 To dgvColumnList.RowCount - 1
-                dgvColumnList.Item(2, index).Value = getKeyPlanLabel("X", dgvColumnList.Item(1, index).Value)
-                dgvColumnList.Item(4, index).Value = getKeyPlanLabel("Y", dgvColumnList.Item(3, index).Value)
+                dgvColumnList.Item(C_CLMXLABEL, index).Value = getKeyPlanLabel("X", dgvColumnList.Item(C_CLMXNO, index).Value)
+                dgvColumnList.Item(C_CLMYLABEL, index).Value = getKeyPlanLabel("Y", dgvColumnList.Item(C_CLMYNO, index).Value)
             Next index
         End If
     End Sub
