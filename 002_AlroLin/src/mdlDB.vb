@@ -117,11 +117,11 @@ Module mdlDB
         Try
             cmd.CommandText = strSQL
             ' The returned reader keeps using the shared connection, so the caller owns it and
-            ' must close it.
+            ' must close it. On error Nothing is returned.
             Ret = cmd.ExecuteReader()
         Catch ex As Exception
             MessageBox.Show("execSQLReader SQL文【 " & strSQL & " 】処理でエラーが発生しました。" & vbCrLf & ex.Message, "確認")
-            Ret = cmd.ExecuteReader()
+            Ret = Nothing
         End Try
 
         Return Ret

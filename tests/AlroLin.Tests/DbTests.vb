@@ -133,4 +133,14 @@ Public Class DbTests
         Next
         Assert.Equal(2, Count("Tm_PillarList"))
     End Sub
+
+    <Fact>
+    Public Sub ReaderOnAFailingQueryShowsTheErrorAndReturnsNothing()
+        TestApp.Main()
+        Using answers As New ModalAnswers
+            answers.Answer(DialogResult.OK)
+            Assert.Null(mdlDB.execSQLReader("SELECT * FROM NoSuchTable"))
+            Assert.Single(answers.Msgs)
+        End Using
+    End Sub
 End Class
